@@ -1,0 +1,4 @@
+Partial Class frmH0302MT
+    Inherits System.Windows.Forms.Form
+
+End Class
