@@ -18,12 +18,23 @@ Public Class frmH0301MT_設定
     Private Const F中止 As Integer = 3
     Private Const F実行 As Integer = 12
 
+    '設定する項目データ（0301 か 0302）と最大項目数
+    Private mudt項目Data() As 項目 = gudt項目Data0301
+    Private mintMax項目 As Integer = C_MAX_項目0301
+
     Public Sub New()
 
         ' この呼び出しはデザイナで必要です。
         InitializeComponent()
         ' InitializeComponent()呼び出しの後で初期化を追加します。
 
+    End Sub
+
+    '項目データを指定して開く（0302 の画面設定など）
+    Friend Sub New(ByVal udt項目Data() As 項目, ByVal intMax項目 As Integer)
+        Me.New()
+        mudt項目Data = udt項目Data
+        mintMax項目 = intMax項目
     End Sub
 
     ''-------------------------------------------------------------------------------
@@ -90,6 +101,14 @@ Public Class frmH0301MT_設定
         Me.mtxtValue(12) = txtValue10
         Me.mtxtValue(13) = txtValue11
         Me.mtxtValue(14) = txtValue12
+        '最大項目数より後の行は使わない（0302 には発注伝票番号がない）
+        If mintMax項目 < 14 Then
+            Label19.Visible = False
+            rbn12.Visible = False
+            cboUse12.Visible = False
+            cboInit12.Visible = False
+            txtValue12.Visible = False
+        End If
 
 
         '----- マスタフォーム表示共通設定 -----
@@ -121,7 +140,7 @@ Public Class frmH0301MT_設定
 
         'ヘッダの環境
         'ヘッダにフォーム名表示
-        CntHP.mcntHP_NAME(0) = gudt項目Data0301(0).strName & " ﾒﾝﾃﾅﾝｽ"
+        CntHP.mcntHP_NAME(0) = mudt項目Data(0).strName & " ﾒﾝﾃﾅﾝｽ"
         'ヘッダ環境表示
         CntHP.mcntHP_Disp()
 
@@ -203,7 +222,7 @@ Public Class frmH0301MT_設定
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
             Case 3
-                ' Reloads from gudt項目Data0301, which discards unsaved edits on screen.
+                ' Reloads from mudt項目Data, which discards unsaved edits on screen.
                 Call subLoad設定()
             Case 12
                 If fnc設定実行() Then
@@ -245,10 +264,10 @@ Public Class frmH0301MT_設定
         Dim i As Integer
         Dim intValue As Integer
 
-        For i = 2 To 14
-            Call subSetComboBox(Me.mcboUse(i), gudt項目Data0301(i).intLevel)
-            Call subSetComboBox(Me.mcboInit(i), gudt項目Data0301(i).intInit)
-            intValue = fncCheck_CInt(gudt項目Data0301(i).strNewSet.Trim)
+        For i = 2 To mintMax項目
+            Call subSetComboBox(Me.mcboUse(i), mudt項目Data(i).intLevel)
+            Call subSetComboBox(Me.mcboInit(i), mudt項目Data(i).intInit)
+            intValue = fncCheck_CInt(mudt項目Data(i).strNewSet.Trim)
 
             Select Case i
                 Case 2
@@ -272,13 +291,13 @@ Public Class frmH0301MT_設定
                 Case 8
                     Me.mtxtValue(i).Text = glngIni担当者.ToString
                 Case Else
-                    Me.mtxtValue(i).Text = gudt項目Data0301(i).strNewSet
+                    Me.mtxtValue(i).Text = mudt項目Data(i).strNewSet
             End Select
 
             ' All radio buttons share GroupBox1, so checking one unchecks the rest. If several
             ' entries have intFocus above 0, the last one in the loop wins. If none does, the
             ' previous choice stays checked.
-            If 0 < gudt項目Data0301(i).intFocus Then
+            If 0 < mudt項目Data(i).intFocus Then
                 Me.mrbn(i).Checked = True
             End If
         Next
@@ -318,9 +337,9 @@ Public Class frmH0301MT_設定
             '再度処理確認
             Exit Function
         End If
-        ' Writes back only entries 2 to 14, matching what subLoad設定 loaded.
-        For i = 2 To 14
-            With gudt項目Data0301(i)
+        ' Writes back only entries 2 to mintMax項目, matching what subLoad設定 loaded.
+        For i = 2 To mintMax項目
+            With mudt項目Data(i)
                 ' Inverse of subSetComboBox: index 0 ("する") is stored as 1 and index 1 ("しない") as
                 ' 0, so 0 Xor 1 = 1 and 1 Xor 1 = 0.
                 .intLevel = Me.mcboUse(i).SelectedIndex Xor 1

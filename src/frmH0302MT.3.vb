@@ -584,9 +584,9 @@ Partial Public Class frmH0302MT
     Private Sub sub画面項目セット処理()
         With Me
             subSet画面項目属性(2, .lbl区分, .cboKUBUN)
-            subSet画面項目属性(3, , .chkItaku)
-            subSet画面項目属性(4, , .chkTOKUBAI)
-            subSet画面項目属性(5, , .chkPrint)
+            subSet画面項目属性(3, Nothing, .chkItaku)
+            subSet画面項目属性(4, Nothing, .chkTOKUBAI)
+            subSet画面項目属性(5, Nothing, .chkPrint)
             subSet画面項目属性(6, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
             subSet画面項目属性(7, .lblSiireCD, .txtSiire, .lblSiireNM)
             subSet画面項目属性(8, .lblTantoCD, .txtTanto, .lblTantoNM)

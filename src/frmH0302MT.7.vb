@@ -200,59 +200,6 @@ Partial Public Class frmH0302MT
     End Sub
 
     ''' <summary>
-    ''' intMRow is the 0-based grid row, so gudtMeisai is read at intMRow + 1. The function returns
-    ''' the dialog's OK flag.
-    ''' </summary>
-    Private Function ShowSyohn_Quick(ByVal intMRow As Integer, ByVal intMaker As Integer,
-                                     ByVal lngJan As Long) As Boolean '18.01.31
-
-        Dim pntPoint As New Point
-        pntPoint.X = 465
-        pntPoint.Y = 233
-        Dim frmQuickSyohn_obj As New FrmSyohn_Quick.frmQuickSyohn
-        With frmQuickSyohn_obj
-            .Location = pntPoint
-
-            .gintInTenpo = modMyTool.fncCheck_CInt(txtTenpo.Text)
-
-            .glngInTanto = modMyTool.fncCheck_CLng(txtTanto.Text)
-
-            .gudtInSiire.mintCD = modMyTool.fncCheck_CInt(txtSiire.Text)
-            .gudtInSiire.mstrNM = lblSiireNM.Text
-            ' This passes 1 when the total label shows any non-blank text.
-            .gudtInSiire.mintSOUGAKU = IIf(lblSOUGAKU.Text.Trim <> "", 1, 0)
-
-            .glngInCD = lngJan
-
-            .gintInMaker = intMaker
-            .gstrInPGMID = gstrPGMID
-
-            .gintIn端数処理 = gint端数処理
-            .gblnInAllTenpo = gblnInAllTenpo   '全社作業区分
-
-            .gintInKinkyu = 2
-
-            .gdecInDKIN = gudtMeisai(intMRow + 1).decDKIN
-            .gdecInDKINS = gudtMeisai(intMRow + 1).decDKINS
-            .gdecInUKIN = gudtMeisai(intMRow + 1).decUKIN
-            .gdecInUKINS = gudtMeisai(intMRow + 1).decUKINS
-
-            .gintInSyohnTenpoLock = modH0302NZ.gintSyohnTenpoLock
-
-            .CommDB = gobjCommDB
-            .gdtbBUMON = modH0302MF_Get.gdtbBUMON
-            .gdtbSIIRE = modH0302MF_Get.gdtbSIIRE
-            .gdtbTENPO = modH0302MF_Get.gdtbTENPO
-
-            .gFrmMs_Get = modH0302NZ.gFrmMs_Get
-        End With
-        frmQuickSyohn_obj.ShowDialog()
-        Refresh()
-        ShowSyohn_Quick = frmQuickSyohn_obj.gblnOutFlag
-
-    End Function
-
-    ''' <summary>
     ''' This returns the gudtMeisai index of the first non-deleted row whose product is missing or
     ''' deleted, or whose department is missing. It returns 0 when every row passes, which is why
     ''' rows start at 1.

@@ -303,6 +303,7 @@ Module modH0302NZ
 
     Public gdtbPrint As System.Data.DataTable = Nothing
     Public gdtbMonitor As System.Data.DataTable = Nothing
+    Public Const gcFD_KOSU As String = "KOSU"                   '印刷データの数量列
 
     Public gdtbHACY As New DataTable()
 
