@@ -41,7 +41,7 @@ Public Class rptMonitor
         AddColumn("帳合", 7, "CYOUAI", "#", StringAlignment.Far)
         AddColumn("行", 5, "GYO", "0", StringAlignment.Far)
         AddColumn("コード", 21, "JAN", "#")
-        Dim rctName As RectangleF = AddColumn("品名", 32, AddressOf rptSITZ.fncLineName)
+        Dim rctName As RectangleF = AddColumn("品名", 29, AddressOf rptSITZ.fncLineName)
         AddColumn("部門", 6, "BUMON", "0", StringAlignment.Far)
         AddColumn("ﾒｰｶｰ", 8, "MAKER", "#", StringAlignment.Far)
         Dim rctKosu As RectangleF = AddColumn("数量", 9, "KOSU", rptSITZ.fncKosuFormat(), StringAlignment.Far)
@@ -49,7 +49,7 @@ Public Class rptMonitor
         Dim rctDkei As RectangleF = AddColumn("原価金額", 13, "DKEIN", "#,##0", StringAlignment.Far)
         AddColumn("売単価", 11, "UKINN", "#,##0", StringAlignment.Far)
         Dim rctUkei As RectangleF = AddColumn("売価金額", 13, "UKEIN", "#,##0", StringAlignment.Far)
-        AddColumn("税", 11, AddressOf rptSITZ.fncTaxMark)
+        AddColumn("税", 14, AddressOf rptSITZ.fncTaxMark)
         AddColumn("委託", 6, Function(r) If(fncCheck_CInt(r(0)("ITAK")) = 1, "委託", ""))
 
         ' 伝票計（伝票の見出し行の値。伝票合計は画面と同じ 原価計＋消費税＋送料－値引）

@@ -44,8 +44,17 @@ Namespace FrmPassWard
             Me.Controls.AddRange(New Control() {mlblMsg, mtxtPass, mbtnOK, mbtnCancel})
             Me.AcceptButton = mbtnOK
             Me.CancelButton = mbtnCancel
-            Me.ActiveControl = mtxtPass
         End Sub
+
+        ''' <summary>開くたびに入力を消して開く。正しいパスワードのときだけ Yes。</summary>
+        Public Shadows Function ShowDialog() As DialogResult
+            mtxtPass.Text = ""
+            Me.ActiveControl = mtxtPass
+            Dim ctlBack As Control = DialogFocus.fncFocused()
+            Dim R As DialogResult = MyBase.ShowDialog()
+            DialogFocus.subRestore(ctlBack)
+            Return R
+        End Function
 
         ''' <summary>数字だけ打てる</summary>
         Private Sub subPass_KeyPress(sender As Object, e As KeyPressEventArgs)

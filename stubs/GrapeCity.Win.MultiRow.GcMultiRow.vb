@@ -10,6 +10,7 @@ Option Explicit On
 Imports System.ComponentModel
 Imports System.Collections.ObjectModel
 Imports System.Globalization
+Imports System.Reflection
 
 Namespace GrapeCity.Win.MultiRow
 
@@ -53,16 +54,23 @@ Namespace GrapeCity.Win.MultiRow
         Private mblnInValidating As Boolean         ' CellValidating の中（重ねて検証しない）
         Private mintEnterCount As Integer           ' CellEnter を起こした回数
         Private mintEnterAtFocus As Integer
+        Private mblnSelectOnFocus As Boolean        ' 検証で止められた後、編集コントロールにフォーカスが戻ったら全選択する
+        Private mblnLeaveValidated As Boolean       ' フォーカスが出るときの検証を済ませた（Mono は Validating を重ねて起こすことがある）
 
         ' ダブルクリックの一打目（グリッド上）の時刻と位置。二打目は編集コントロールに当たる
         Private mdtLastDown As DateTime = DateTime.MinValue
         Private mintLastDownRow As Integer = -1
         Private mintLastDownCell As Integer = -1
 
+        Private Shared ReadOnly sclrCurrent As Color = Color.FromArgb(255, 255, 192)   ' カーソルのセルと編集コントロールの背景
+
         Private mblnReadOnly As Boolean
         Private menmScrollBars As ScrollBars = ScrollBars.Both
         Private ReadOnly mAltStyle As CellStyle
         Private ReadOnly mShortcut As New ShortcutKeyManager()
+        Private ReadOnly mToolTip As New ToolTip()
+        Private mintTipRow As Integer = -1           ' マウスの下のセル（ツールチップ用）
+        Private mintTipCol As Integer = -1
 
         Public Event CellEnter As EventHandler(Of CellEventArgs)
         Public Event CellLeave As EventHandler(Of CellEventArgs)
@@ -95,7 +103,7 @@ Namespace GrapeCity.Win.MultiRow
                 .ScrollBars = ScrollBars.Both
                 .GridColor = Color.LightGray
                 .BackgroundColor = SystemColors.AppWorkspace
-                .ShowCellToolTips = True
+                .ShowCellToolTips = False
             End With
 
             mTextEditor = New TextBoxEditingControl()
@@ -344,7 +352,13 @@ Namespace GrapeCity.Win.MultiRow
             Dim lstCol As New List(Of Integer)()
             Dim intRowHeight As Integer = 22
             Dim intHeadHeight As Integer = 24
+            ' 行ヘッダーのセルは DataGridView の行ヘッダー（行番号）にする
+            mdgv.RowHeadersVisible = False
             For Each objCell As Cell In lstShow
+                If TypeOf objCell Is RowHeaderCell Then
+                    subSetRowHeader(DirectCast(objCell, RowHeaderCell))
+                    Continue For
+                End If
                 Dim objCol As DataGridViewColumn
                 If TypeOf objCell Is CheckBoxCell Then
                     objCol = New DataGridViewCheckBoxColumn()
@@ -376,7 +390,6 @@ Namespace GrapeCity.Win.MultiRow
                 If objCell.Style.Font IsNot Nothing Then intRowHeight = Math.Max(intRowHeight, objCell.Style.Font.Height + 8)
 
                 mdgv.Columns.Add(objCol)
-                If TypeOf objCell Is RowHeaderCell AndAlso objCol.Index = 0 Then objCol.Frozen = True
                 mintColOfCell(objCell.CellIndex) = objCol.Index
                 lstCol.Add(objCell.CellIndex)
             Next
@@ -389,6 +402,28 @@ Namespace GrapeCity.Win.MultiRow
                                    .OrderBy(Function(c) c.TabIndex) _
                                    .ThenBy(Function(c) c.CellIndex) _
                                    .Select(Function(c) c.CellIndex).ToArray()
+        End Sub
+
+        ''' <summary>行ヘッダー（行番号の欄）の幅と色を、行ヘッダーのセルとその上の見出しセルから決める。</summary>
+        Private Sub subSetRowHeader(ByVal objCell As RowHeaderCell)
+            mdgv.RowHeadersVisible = True
+            mdgv.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
+            mdgv.RowHeadersWidth = Math.Max(objCell.Size.Width, 8)
+            Dim st As CellStyle = objCell.Style
+            With mdgv.RowHeadersDefaultCellStyle
+                If st.BackColor <> Color.Empty Then .BackColor = st.BackColor : .SelectionBackColor = st.BackColor
+                If st.ForeColor <> Color.Empty Then .ForeColor = st.ForeColor : .SelectionForeColor = st.ForeColor
+                If st.Font IsNot Nothing Then .Font = st.Font
+                .Alignment = fncAlign(st.TextAlign)
+            End With
+            Dim objHead As ColumnHeaderCell = fncHeaderFor(objCell)
+            If objHead IsNot Nothing Then
+                With mdgv.TopLeftHeaderCell.Style
+                    If objHead.Style.BackColor <> Color.Empty Then .BackColor = objHead.Style.BackColor
+                    If objHead.Style.ForeColor <> Color.Empty Then .ForeColor = objHead.Style.ForeColor
+                End With
+                mdgv.TopLeftHeaderCell.Value = objHead.DisplayText
+            End If
         End Sub
 
         ''' <summary>行のセルの位置に重なる見出しセル（二段の見出しは段の高さの割合で合わせる）。</summary>
@@ -426,7 +461,10 @@ Namespace GrapeCity.Win.MultiRow
             If mintCellOfCol.Length > 0 Then mdgv.RowCount = mlstRows.Count
             For intR As Integer = mlstRows.Count - intCount To mlstRows.Count - 1
                 For Each objCell As Cell In mlstRows(intR).Cells
-                    If objCell.ToolTipText <> "" Then subCellToolTipChanged(objCell)
+                    If TypeOf objCell Is RowHeaderCell AndAlso intR < mdgv.RowCount Then
+                        mdgv.Rows(intR).HeaderCell.Value = objCell.DisplayText
+                    End If
+                    If TypeOf objCell Is CheckBoxCell Then subCellValueChanged(objCell)
                 Next
             Next
             subSyncDgvCurrent()
@@ -448,6 +486,7 @@ Namespace GrapeCity.Win.MultiRow
             Next
             mlstRows.RemoveRange(intFrom, mlstRows.Count - intFrom)
             If mintCellOfCol.Length > 0 Then mdgv.RowCount = mlstRows.Count
+            If mlstRows.Count = 0 Then mdgv.subScrollH(0)    ' 空になったら左端（一段目）に戻す
             subSyncDgvCurrent()
         End Sub
 #End Region
@@ -548,24 +587,32 @@ Namespace GrapeCity.Win.MultiRow
         ''' </summary>
         Friend Sub subMoveRow(ByVal intStep As Integer)
             If mTemplate Is Nothing OrElse mintCurRow < 0 Then Return
+            Dim intRow, intCell As Integer
+            If Not fncFindRow(intStep, intRow, intCell) Then Return      ' 行き先がなければ何もしない
             If Not fncValidateForMove() Then Return
             If mintCurRow < 0 Then Return
+            If fncFindRow(intStep, intRow, intCell) Then subGoTo(intRow, intCell) Else subStay()
+        End Sub
+
+        Private Function fncFindRow(ByVal intStep As Integer, ByRef intRow As Integer, ByRef intCell As Integer) As Boolean
             Dim intR As Integer = mintCurRow + intStep
             Do While intR >= 0 AndAlso intR < mlstRows.Count
                 If fncCanStop(intR, mintCurCell, False) Then
-                    subGoTo(intR, mintCurCell)
-                    Return
+                    intRow = intR
+                    intCell = mintCurCell
+                    Return True
                 End If
                 For Each intC As Integer In mintTabOrder
                     If fncCanStop(intR, intC, True) Then
-                        subGoTo(intR, intC)
-                        Return
+                        intRow = intR
+                        intCell = intC
+                        Return True
                     End If
                 Next
                 intR += intStep
             Loop
-            subStay()
-        End Sub
+            Return False
+        End Function
 
         ''' <summary>移動の前の検証。CellEnter の中（入ったばかりのセル）からの移動では検証しない。</summary>
         Private Function fncValidateForMove() As Boolean
@@ -593,18 +640,39 @@ Namespace GrapeCity.Win.MultiRow
                 mblnInValidating = False
             End Try
             If e.Cancel Then
-                If blnRefocus AndAlso CurrentCell IsNot Nothing Then
-                    If mEditor Is Nothing Then
-                        subBeginEditIfFocused()
-                    ElseIf Me.ContainsFocus Then
-                        mEditor.Focus()
-                        subSelectAll()
-                    End If
+                ' メッセージボックスが出たあとはフォーカスがまだ戻っていないことがあるので、戻ってから編集に戻す
+                If mEditor IsNot Nothing Then subSelectAll()
+                If blnRefocus AndAlso CurrentCell IsNot Nothing AndAlso Me.IsHandleCreated Then
+                    mblnSelectOnFocus = True
+                    Me.BeginInvoke(New MethodInvoker(AddressOf subBackToEdit))
                 End If
                 Return False
             End If
             Return True
         End Function
+
+        ''' <summary>検証で止められたセルの編集に戻る（フォームが前面にあるときだけフォーカスを取る）。</summary>
+        Private Sub subBackToEdit()
+            If CurrentCell Is Nothing Then Return
+            If Not Me.ContainsFocus Then
+                Dim frm As Form = Me.FindForm()
+                If frm Is Nothing OrElse Form.ActiveForm IsNot frm OrElse frm.ActiveControl IsNot Me Then Return
+            End If
+            If mEditor Is Nothing Then
+                subBeginEdit()
+            Else
+                If Not mEditor.ContainsFocus Then mEditor.Focus()
+                subSelectAll()
+            End If
+            mblnSelectOnFocus = False
+        End Sub
+
+        ''' <summary>編集コントロールにフォーカスが戻った: 検証で止められた後なら文字を全選択する（打ち直しやすいように）。</summary>
+        Friend Sub subEditorGotFocus()
+            If Not mblnSelectOnFocus Then Return
+            mblnSelectOnFocus = False
+            subSelectAll()
+        End Sub
 
         ''' <summary>検証済みとして移る（編集中の値は確定し、CellLeave → CellEnter → 編集開始）。</summary>
         Private Sub subGoTo(ByVal intRow As Integer, ByVal intCell As Integer)
@@ -651,15 +719,35 @@ Namespace GrapeCity.Win.MultiRow
             subPlaceEditor()
         End Sub
 
+        ''' <summary>カーソルのセルが見える位置まで縦横にスクロールする（横は列単位）。</summary>
         Private Sub subSyncDgvCurrent()
-            Try
-                If mintCurRow >= 0 AndAlso mintCurRow < mdgv.RowCount AndAlso mintCurCell >= 0 AndAlso
-                   mintCurCell < mintColOfCell.Length AndAlso mintColOfCell(mintCurCell) >= 0 Then
-                    mdgv.CurrentCell = mdgv.Rows(mintCurRow).Cells(mintColOfCell(mintCurCell))
-                End If
-            Catch ex As InvalidOperationException
-                ' 表示のスクロールだけの目的なので、できなければそのまま
-            End Try
+            If mintCurRow < 0 OrElse mintCurRow >= mdgv.RowCount OrElse mintCurCell < 0 OrElse
+               mintCurCell >= mintColOfCell.Length OrElse mintColOfCell(mintCurCell) < 0 Then Return
+            Dim intCol As Integer = mintColOfCell(mintCurCell)
+            ' 横: 表示の先頭の列を、カーソルの列が右端まで収まるところへ
+            Dim intView As Integer = mdgv.ClientSize.Width - If(mdgv.RowHeadersVisible, mdgv.RowHeadersWidth, 0) - mdgv.fncVScrollWidth()
+            Dim intFirst As Integer = mdgv.fncColumnAt(mdgv.HorizontalScrollingOffset)
+            Dim intTarget As Integer = intFirst
+            If intCol < intFirst Then
+                intTarget = intCol
+            ElseIf mdgv.fncColumnStart(intCol) + mdgv.Columns(intCol).Width - mdgv.fncColumnStart(intFirst) > intView Then
+                ' 右へ送るときは、右端の列まで収まるところまで一度に送る（二段組みの下の段がまとめて見える）
+                Dim intRight As Integer = mdgv.fncColumnStart(mdgv.Columns.Count)
+                Do While intTarget < intCol AndAlso intRight - mdgv.fncColumnStart(intTarget) > intView
+                    intTarget += 1
+                Loop
+            End If
+            If mdgv.HorizontalScrollingOffset <> mdgv.fncColumnStart(intTarget) Then mdgv.subScrollH(mdgv.fncColumnStart(intTarget))
+            ' 縦: 行が表示範囲に入るように
+            Dim intRowH As Integer = Math.Max(1, mdgv.RowTemplate.Height)
+            Dim intViewH As Integer = mdgv.ClientSize.Height - If(mdgv.ColumnHeadersVisible, mdgv.ColumnHeadersHeight, 0) - mdgv.fncHScrollHeight()
+            Dim intRows As Integer = Math.Max(1, intViewH \ intRowH)
+            Dim intTop As Integer = mdgv.fncFirstRow()
+            If mintCurRow < intTop Then
+                mdgv.subScrollV(mintCurRow)
+            ElseIf mintCurRow >= intTop + intRows Then
+                mdgv.subScrollV(mintCurRow - intRows + 1)
+            End If
         End Sub
 #End Region
 
@@ -712,6 +800,8 @@ Namespace GrapeCity.Win.MultiRow
                     .InterceptArrowKeys = objNum.InterceptArrowKeys
                     .TextAlign = fncHAlign(st.TextAlign)
                     .ImeMode = st.ImeMode
+                    ' 増減の幅が 0 ならスピンボタンは役に立たないので、NotShown と同じく出さない
+                    .subShowSpinButton(objNum.ShowSpinButton <> CellButtonVisibility.NotShown AndAlso objNum.Increment > 0D)
                     .Value = decValue
                     .Minimum = Math.Min(objNum.Minimum, decValue)
                     .Maximum = Math.Max(objNum.Maximum, decValue)
@@ -719,7 +809,7 @@ Namespace GrapeCity.Win.MultiRow
                 End With
                 ctl = mNumEditor
             End If
-            ctl.BackColor = SystemColors.Window
+            ctl.BackColor = sclrCurrent
             ctl.ForeColor = If(st.ForeColor <> Color.Empty, st.ForeColor, SystemColors.WindowText)
             mstrEditStartText = ctl.Text
             mEditor = ctl
@@ -808,9 +898,10 @@ Namespace GrapeCity.Win.MultiRow
                 mEditor.Location = New Point(-mEditor.Width - 10, -mEditor.Height - 10)
                 Return
             End If
-            Dim intH As Integer = Math.Min(rc.Height - 2, Math.Max(mEditor.Height, 1))
-            If mEditor Is mTextEditor Then intH = rc.Height - 2
-            mEditor.SetBounds(rc.X + 1, rc.Y + 1 + Math.Max(0, (rc.Height - 2 - intH) \ 2), rc.Width - 2, intH)
+            ' 高さはセルに合わせ、コントロールが自分で高さを決めたときは上下中央に置く
+            mEditor.SetBounds(rc.X + 2, rc.Y + 1, rc.Width - 4, rc.Height - 2)
+            Dim intH As Integer = mEditor.Height
+            If intH < rc.Height - 2 Then mEditor.Top = rc.Y + 1 + (rc.Height - 2 - intH) \ 2
         End Sub
 
         ''' <summary>チェックボックスのクリック: CellContentClick を起こし、ハンドラーが値を変えなければ値を反転する。</summary>
@@ -845,17 +936,51 @@ Namespace GrapeCity.Win.MultiRow
             Dim intRow As Integer = objCell.mRow.Index
             If objCell.CellIndex < 0 OrElse objCell.CellIndex >= mintColOfCell.Length Then Return
             Dim intCol As Integer = mintColOfCell(objCell.CellIndex)
-            If intCol >= 0 AndAlso intRow >= 0 AndAlso intRow < mdgv.RowCount Then mdgv.InvalidateCell(intCol, intRow)
+            If intCol >= 0 AndAlso intRow >= 0 AndAlso intRow < mdgv.RowCount Then
+                ' チェックボックスは DataGridView のセルの値で描かれるので、値そのものも渡す
+                If TypeOf objCell Is CheckBoxCell Then mdgv.Rows(intRow).Cells(intCol).Value = DirectCast(objCell, CheckBoxCell).fncIsChecked()
+                mdgv.InvalidateCell(intCol, intRow)
+            End If
         End Sub
 
+        ''' <summary>マウスの下のセルのツールチップが変わったら出し直す。</summary>
         Friend Sub subCellToolTipChanged(ByVal objCell As Cell)
-            If objCell.mRow Is Nothing Then Return
-            Dim intRow As Integer = objCell.mRow.Index
-            If objCell.CellIndex < 0 OrElse objCell.CellIndex >= mintColOfCell.Length Then Return
-            Dim intCol As Integer = mintColOfCell(objCell.CellIndex)
-            If intCol >= 0 AndAlso intRow >= 0 AndAlso intRow < mdgv.RowCount Then
-                mdgv.Rows(intRow).Cells(intCol).ToolTipText = objCell.ToolTipText
+            If objCell.mRow Is Nothing OrElse objCell.CellIndex < 0 OrElse objCell.CellIndex >= mintColOfCell.Length Then Return
+            If objCell.mRow.Index = mintTipRow AndAlso mintColOfCell(objCell.CellIndex) = mintTipCol AndAlso mintTipCol >= 0 Then
+                subShowTip(objCell.ToolTipText)
             End If
+        End Sub
+
+        ''' <summary>マウスの少し下にツールチップを出す（空なら消す）。</summary>
+        Private Sub subShowTip(ByVal strTip As String)
+            If String.IsNullOrEmpty(strTip) Then
+                mToolTip.Hide(mdgv)
+                Return
+            End If
+            Dim pt As Point = mdgv.PointToClient(Cursor.Position)
+            mToolTip.Show(strTip, mdgv, pt.X, pt.Y + 20, 5000)
+        End Sub
+
+        Private Sub mdgv_MouseLeave(sender As Object, e As EventArgs) Handles mdgv.MouseLeave
+            mintTipRow = -1
+            mintTipCol = -1
+            mToolTip.Hide(mdgv)
+        End Sub
+
+        ''' <summary>セルのツールチップ（Mono の DataGridView はセルのツールチップを出さないので自分で出す）。</summary>
+        Private Sub mdgv_CellMouseEnter(sender As Object, e As DataGridViewCellEventArgs) Handles mdgv.CellMouseEnter
+            Dim strTip As String = ""
+            mintTipRow = e.RowIndex
+            mintTipCol = e.ColumnIndex
+            If e.RowIndex >= 0 AndAlso e.RowIndex < mlstRows.Count AndAlso e.ColumnIndex >= 0 AndAlso e.ColumnIndex < mintCellOfCol.Length Then
+                strTip = mlstRows(e.RowIndex).Cells(mintCellOfCol(e.ColumnIndex)).ToolTipText
+            End If
+            subShowTip(strTip)
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then mToolTip.Dispose()
+            MyBase.Dispose(disposing)
         End Sub
 
         Friend Sub subInvalidateCells()
@@ -879,8 +1004,8 @@ Namespace GrapeCity.Win.MultiRow
             Dim clrBack As Color = fncBackColor(objCell, e.RowIndex)
             Dim clrFore As Color = fncForeColor(objCell)
             If e.RowIndex = mintCurRow AndAlso objCell.CellIndex = mintCurCell Then
-                clrBack = SystemColors.Highlight
-                clrFore = SystemColors.HighlightText
+                clrBack = sclrCurrent
+                clrFore = SystemColors.WindowText
             End If
             e.CellStyle.BackColor = clrBack
             e.CellStyle.SelectionBackColor = clrBack
@@ -939,6 +1064,25 @@ Namespace GrapeCity.Win.MultiRow
                     Return HorizontalAlignment.Left
             End Select
         End Function
+
+        ''' <summary>行ヘッダーは行番号だけを描く（現在行の印は出さない）。</summary>
+        Private Sub mdgv_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles mdgv.CellPainting
+            If e.ColumnIndex <> -1 OrElse e.RowIndex < 0 Then Return
+            Dim st As DataGridViewCellStyle = mdgv.RowHeadersDefaultCellStyle
+            Dim rc As Rectangle = e.CellBounds
+            Using br As New SolidBrush(If(st.BackColor.IsEmpty, SystemColors.Control, st.BackColor))
+                e.Graphics.FillRectangle(br, rc)
+            End Using
+            Using pn As New Pen(mdgv.GridColor)
+                e.Graphics.DrawLine(pn, rc.Left, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1)
+                e.Graphics.DrawLine(pn, rc.Right - 1, rc.Top, rc.Right - 1, rc.Bottom - 1)
+            End Using
+            Dim strText As String = If(e.Value Is Nothing, "", e.Value.ToString())
+            TextRenderer.DrawText(e.Graphics, strText, If(st.Font, mdgv.Font), rc,
+                                  If(st.ForeColor.IsEmpty, SystemColors.ControlText, st.ForeColor),
+                                  TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
+            e.Handled = True
+        End Sub
 
         Private Sub mdgv_Scroll(sender As Object, e As ScrollEventArgs) Handles mdgv.Scroll
             subPlaceEditor()
@@ -1050,6 +1194,7 @@ Namespace GrapeCity.Win.MultiRow
         ''' <summary>フォーカスが入ったら（マウスの処理の後で）カーソルのセルの CellEnter と編集開始。</summary>
         Protected Overrides Sub OnEnter(e As EventArgs)
             MyBase.OnEnter(e)
+            mblnLeaveValidated = False
             mintEnterAtFocus = mintEnterCount
             If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf subAfterFocusIn))
         End Sub
@@ -1072,13 +1217,14 @@ Namespace GrapeCity.Win.MultiRow
 
         ''' <summary>フォーカスがグリッドの外へ出るとき: 今のセルを検証し、Cancel ならフォーカスを留める。</summary>
         Protected Overrides Sub OnValidating(e As CancelEventArgs)
-            If Not mblnInValidating AndAlso CurrentCell IsNot Nothing Then
+            If Not mblnInValidating AndAlso Not mblnLeaveValidated AndAlso CurrentCell IsNot Nothing Then
                 If Not fncValidateCurrent(False) Then
                     e.Cancel = True
                     Return
                 End If
                 If CurrentCell IsNot Nothing Then
                     subCloseEditor(True)
+                    mblnLeaveValidated = True
                     RaiseEvent CellLeave(Me, New CellEventArgs(mintCurRow, mintCurCell, CurrentCell.Name))
                 End If
             End If
@@ -1130,6 +1276,79 @@ Namespace GrapeCity.Win.MultiRow
             MyBase.OnMouseDoubleClick(e)
         End Sub
 
+        ' Mono の DataGridView は HorizontalScrollingOffset・FirstDisplayedScrollingRowIndex を設定しても表示が
+        ' 動かない（表示の先頭の列・行はスクロールバーの Scroll でだけ変わる）。Mono ではスクロールバーを
+        ' 動かしたときと同じ内部の処理を呼ぶ。.NET Framework にはこの名前のメソッドがないので公開のプロパティを使う。
+        Private Shared ReadOnly smiHScroll As MethodInfo = GetType(DataGridView).GetMethod("OnHScrollBarScroll", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Private Shared ReadOnly smiVScroll As MethodInfo = GetType(DataGridView).GetMethod("OnVScrollBarScroll", BindingFlags.Instance Or BindingFlags.NonPublic)
+
+        ''' <summary>縦スクロールバーが出ていればその幅。</summary>
+        Friend Function fncVScrollWidth() As Integer
+            If Me.VerticalScrollBar IsNot Nothing AndAlso Me.VerticalScrollBar.Visible Then Return Me.VerticalScrollBar.Width
+            Return 0
+        End Function
+
+        ''' <summary>横スクロールバーが出ていればその高さ。</summary>
+        Friend Function fncHScrollHeight() As Integer
+            If Me.HorizontalScrollBar IsNot Nothing AndAlso Me.HorizontalScrollBar.Visible Then Return Me.HorizontalScrollBar.Height
+            Return 0
+        End Function
+
+        ''' <summary>列の左端（スクロールしていないときの位置）。</summary>
+        Friend Function fncColumnStart(ByVal intCol As Integer) As Integer
+            Dim intX As Integer = 0
+            For intI As Integer = 0 To Math.Min(intCol, Me.Columns.Count) - 1
+                If Me.Columns(intI).Visible Then intX += Me.Columns(intI).Width
+            Next
+            Return intX
+        End Function
+
+        ''' <summary>位置 intX を含む列。</summary>
+        Friend Function fncColumnAt(ByVal intX As Integer) As Integer
+            Dim intStart As Integer = 0
+            For intI As Integer = 0 To Me.Columns.Count - 1
+                If Me.Columns(intI).Visible Then
+                    If intX < intStart + Me.Columns(intI).Width Then Return intI
+                    intStart += Me.Columns(intI).Width
+                End If
+            Next
+            Return Math.Max(0, Me.Columns.Count - 1)
+        End Function
+
+        ''' <summary>表示の先頭の行。</summary>
+        Friend Function fncFirstRow() As Integer
+            If smiVScroll Is Nothing Then Return Math.Max(0, Me.FirstDisplayedScrollingRowIndex)
+            If Me.VerticalScrollBar Is Nothing OrElse Not Me.VerticalScrollBar.Visible Then Return 0
+            Return Me.VerticalScrollBar.Value \ Math.Max(1, Me.RowTemplate.Height)
+        End Function
+
+        ''' <summary>横に intX（列の左端）までスクロールする。</summary>
+        Friend Sub subScrollH(ByVal intX As Integer)
+            If smiHScroll Is Nothing Then
+                Me.HorizontalScrollingOffset = Math.Max(0, intX)
+                Return
+            End If
+            Dim sb As ScrollBar = Me.HorizontalScrollBar
+            If sb Is Nothing OrElse Not sb.Visible Then Return
+            intX = Math.Max(sb.Minimum, Math.Min(intX, sb.Maximum))
+            If sb.Value <> intX Then sb.Value = intX
+            smiHScroll.Invoke(Me, New Object() {sb, New ScrollEventArgs(ScrollEventType.ThumbPosition, intX)})
+        End Sub
+
+        ''' <summary>行 intRow が先頭になるまで縦にスクロールする。</summary>
+        Friend Sub subScrollV(ByVal intRow As Integer)
+            If smiVScroll Is Nothing Then
+                If intRow >= 0 AndAlso intRow < Me.RowCount Then Me.FirstDisplayedScrollingRowIndex = intRow
+                Return
+            End If
+            Dim sb As ScrollBar = Me.VerticalScrollBar
+            If sb Is Nothing OrElse Not sb.Visible Then Return
+            Dim intY As Integer = Math.Max(0, intRow) * Math.Max(1, Me.RowTemplate.Height)
+            intY = Math.Max(sb.Minimum, Math.Min(intY, sb.Maximum))
+            If sb.Value <> intY Then sb.Value = intY
+            smiVScroll.Invoke(Me, New Object() {sb, New ScrollEventArgs(ScrollEventType.ThumbPosition, intY)})
+        End Sub
+
         Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
             Return False
         End Function
@@ -1167,6 +1386,11 @@ Namespace GrapeCity.Win.MultiRow
                 Me.OnDoubleClick(EventArgs.Empty)
             End If
         End Sub
+
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            MyBase.OnGotFocus(e)
+            If mOwner IsNot Nothing Then mOwner.subEditorGotFocus()
+        End Sub
     End Class
 
     ''' <summary>数値セルの編集コントロール。</summary>
@@ -1181,7 +1405,15 @@ Namespace GrapeCity.Win.MultiRow
                 If TypeOf ctl Is TextBox Then
                     AddHandler ctl.MouseDown, AddressOf subInnerMouseDown
                     AddHandler ctl.DoubleClick, AddressOf subInnerDoubleClick
+                    AddHandler ctl.GotFocus, AddressOf subInnerGotFocus
                 End If
+            Next
+        End Sub
+
+        ''' <summary>スピンボタン（内側のテキストボックス以外の子）を出すか隠すか。</summary>
+        Friend Sub subShowSpinButton(ByVal blnShow As Boolean)
+            For Each ctl As Control In Me.Controls
+                If Not TypeOf ctl Is TextBox Then ctl.Visible = blnShow
             Next
         End Sub
 
@@ -1189,6 +1421,10 @@ Namespace GrapeCity.Win.MultiRow
             If e.Button = MouseButtons.Left AndAlso mOwner IsNot Nothing AndAlso mOwner.fncIsFollowUpClick() Then
                 Me.OnDoubleClick(EventArgs.Empty)
             End If
+        End Sub
+
+        Private Sub subInnerGotFocus(ByVal sender As Object, ByVal e As EventArgs)
+            If mOwner IsNot Nothing Then mOwner.subEditorGotFocus()
         End Sub
 
         Private Sub subInnerDoubleClick(ByVal sender As Object, ByVal e As EventArgs)

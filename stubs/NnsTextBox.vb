@@ -194,6 +194,7 @@ Namespace NnsTextBox
             End If
             MyBase.OnValidating(e)
         End Sub
+
         Protected Overrides Sub OnValidated(e As EventArgs)
             If mblnSkipValidated Then
                 mblnSkipValidated = False

@@ -60,7 +60,9 @@ Namespace cls共通
             mintPassWord = -1
             mtxtPass.Text = ""
             Me.ActiveControl = mtxtPass
+            Dim ctlBack As Control = DialogFocus.fncFocused()
             Dim R As DialogResult = MyBase.ShowDialog()
+            DialogFocus.subRestore(ctlBack)
             Dim intPass As Integer
             If R = DialogResult.OK AndAlso Integer.TryParse(mtxtPass.Text, intPass) Then
                 mintPassWord = intPass

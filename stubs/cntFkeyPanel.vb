@@ -105,12 +105,12 @@ Namespace cntFkeyPanel
         End Sub
 
         ''' <summary>
-        ''' キー番号 intKey（1～24）が使用可なら cntFkey_Down を起こす。Shift の段を表示中（または Shift を押している）
-        ''' ときの 1～12 は 13～24 として扱う（フォームは Shift+F1 でも F1 の番号を渡すため）。
+        ''' キー番号 intKey（1～24）が使用可なら cntFkey_Down を起こす。Shift を押しながらの 1～12 は 13～24 として扱う
+        ''' （フォームは Shift+F1 でも F1 の番号を渡すため）。段の表示ではなく Shift の状態で決める：ダイアログが
+        ''' Shift の離しを受け取ると、表示は Shift の段のまま残ることがある。
         ''' </summary>
         Public Sub cntFkey_Down_Chk(ByVal intKey As Integer)
-            If intKey >= 1 AndAlso intKey <= 12 AndAlso
-                    (mintRow = 2 OrElse (Control.ModifierKeys And Keys.Shift) = Keys.Shift) Then
+            If intKey >= 1 AndAlso intKey <= 12 AndAlso (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
                 intKey += 12
             End If
             subKeyDown(intKey)

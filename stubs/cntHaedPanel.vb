@@ -91,8 +91,9 @@ Namespace cntHaedPanel
             Dim intTopH As Integer = Math.Max(24, Math.Min(40, h \ 2 - 6))
             mlblPgm.SetBounds(w - 220, 6, 212, 18)
             mlblTitle.SetBounds(8, 4, Math.Max(10, w - 240), intTopH)
-            ' 下段：店舗・端末・担当者。フォームは左下に「プリンター」と「処理区分」のラベルを重ねるので、左 270 を空ける。
-            Dim intLeft As Integer = Math.Min(270, w \ 3)
+            ' 下段：店舗・端末・担当者。フォームは左下に「プリンター」と「処理区分」のラベル（幅約 260）を重ねるので、
+            ' 左の 3 割を空ける（フォームが拡大表示されてもラベルと同じ割合で広がる）。
+            Dim intLeft As Integer = w * 3 \ 10
             mlblInfo.SetBounds(intLeft, intTopH + 4, Math.Max(10, w - intLeft - 8), 24)
         End Sub
 

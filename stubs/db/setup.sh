@@ -1,6 +1,6 @@
 #!/bin/sh
 # H0302NZ: PostgreSQL 15 を（なければ入れて）起動し、データベース h0302nz を作り直して、
-# スキーマ src/DB/*.sql（名前順）と見本データ stubs/db/sample.sql を読み込む。
+# スキーマ src/DB/*.sql（名前順）と見本データ stubs/db/sample*.sql を読み込む。
 # 何度でも実行できる（毎回データベースを消して作り直す）。root で実行する（root 以外は sudo を使う）。
 set -eu
 export LC_ALL=C
@@ -72,5 +72,11 @@ for f in "$ROOT"/src/DB/*.sql; do
     load "$f"
 done
 load "$HERE/sample.sql"
+load "$HERE/sample_hacyu.sql"
+
+# 5. 画面のフォント名（ＭＳ ゴシック 等）を IPA ゴシックに読み替える
+if [ -d /etc/fonts/conf.d ]; then
+    $SUDO cp "$HERE/../fonts/99-ms-gothic.conf" /etc/fonts/conf.d/
+fi
 
 echo "setup: database $DB_NAME ready on 127.0.0.1"

@@ -1,0 +1,53 @@
+''' <summary>
+''' テスト用：開いたモーダル画面（ダイアログ・メッセージボックス）に、登録した順に答える。
+''' 答えの無いモーダル画面は Cancel で閉じ、Unanswered に残す（テストが止まらないように）。
+''' </summary>
+Friend Class ModalAnswer
+
+    Private Shared ReadOnly mqueAnswer As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
+    Private Shared WithEvents mtmrAnswer As New Timer With {.Interval = 200}
+    Private Shared mfrmLast As Form = Nothing
+    Public Shared ReadOnly Unanswered As New List(Of String)
+
+    ''' <summary>型 T の画面が開いたら act で答える</summary>
+    Public Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+        Enqueue(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    ''' <summary>見出し「確認」のメッセージボックスにボタンで答え、その文を strMsg に残す</summary>
+    Public Shared Sub Message(ByVal enmResult As DialogResult, Optional ByVal lstMsg As List(Of String) = Nothing)
+        Enqueue(Function(f) f.Text = "確認",
+                Sub(f)
+                    If lstMsg IsNot Nothing Then lstMsg.Add(fncMessageText(f))
+                    f.DialogResult = enmResult
+                End Sub)
+    End Sub
+
+    ''' <summary>メッセージボックスの文（Mono ではフォームの文字列の欄にある）</summary>
+    Private Shared Function fncMessageText(ByVal frm As Form) As String
+        Dim enmFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Return String.Join(" ", frm.GetType().GetFields(enmFlags).Where(Function(fi) fi.FieldType Is GetType(String)).
+                                    Select(Function(fi) CStr(fi.GetValue(frm))))
+    End Function
+
+    Private Shared Sub Enqueue(ByVal fncMatch As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        mqueAnswer.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(fncMatch, act))
+        mtmrAnswer.Start()
+    End Sub
+
+    Private Shared Sub mtmrAnswer_Tick(sender As Object, e As EventArgs) Handles mtmrAnswer.Tick
+        Dim frmModal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If frmModal Is Nothing OrElse frmModal Is mfrmLast Then Return
+        '閉じたダイアログの後始末（Mono のファイナライザー）が閉じた持ち主の画面に触れないように
+        frmModal.Owner = Nothing
+        If mqueAnswer.Count = 0 Then
+            mfrmLast = frmModal
+            Unanswered.Add(frmModal.Text)
+            frmModal.DialogResult = DialogResult.Cancel
+        ElseIf mqueAnswer.Peek().Key.Invoke(frmModal) Then
+            mfrmLast = frmModal
+            mqueAnswer.Dequeue().Value.Invoke(frmModal)
+        End If
+    End Sub
+
+End Class
