@@ -303,7 +303,7 @@ Module modH0302NZ
 
     Public gdtbPrint As System.Data.DataTable = Nothing
     Public gdtbMonitor As System.Data.DataTable = Nothing
-    Public Const gcFD_KOSU As String = "KOSU"                   '印刷データの数量列
+    Public Const gcFD_KOSU As String = "SETKOSU"                '数量を作り直した印刷データの列（SQL には無いので毎回作り直す）
 
     Public gdtbHACY As New DataTable()
 

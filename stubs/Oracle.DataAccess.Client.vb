@@ -322,6 +322,8 @@ Namespace Oracle.DataAccess.Client
                 rdr.GetValues(objVals)
                 Dim row As DataRow = dtb.NewRow()
                 For i As Integer = 0 To objVals.Length - 1
+                    'Oracle の NUMBER と同じく、小数は末尾の 0 を持たない（8.00 → 8）
+                    If TypeOf objVals(i) Is Decimal Then objVals(i) = CDec(objVals(i)) / 1.0000000000000000000000000000D
                     row(intCols(i)) = objVals(i)
                 Next
                 dtb.Rows.Add(row)

@@ -10,4 +10,4 @@ fi
 bash stubs/db/setup.sh
 dotnet build tests/H0302NZ.Tests/H0302NZ.Tests.vbproj -c Release -nologo -v q
 out=tests/H0302NZ.Tests/bin/Release/net48
-xvfb-run -a env MONO_IOMAP=all mono "$out/xunit.console.exe" "$out/H0302NZ.Tests.dll" -noappdomain -parallel none
+xvfb-run -a -s "-screen 0 1280x1024x24" env MONO_IOMAP=all mono "$out/xunit.console.exe" "$out/H0302NZ.Tests.dll" -noappdomain -parallel none
