@@ -59,8 +59,8 @@ INSERT INTO TANTO (KAISYA, CD, NM, TENPO, TLEVEL, PASSWD, DELDATE) VALUES
 
 -- 部門（40 は委託、50 は非課税）
 INSERT INTO BUMON (KAISYA, CD, NM, URITAX, SIRTAX, TAXNO1, TAXNO2, TAXNO_D, IKUBN) VALUES
- (1, 10, '食品',   1, 1, 2, 2, 2, 0),
- (1, 20, '日用品', 1, 1, 1, 1, 1, 0),
+ (1, 10, '食品',   0, 0, 2, 2, 2, 0),
+ (1, 20, '日用品', 0, 0, 1, 1, 1, 0),
  (1, 30, '衣料',   1, 1, 1, 1, 1, 0),
  (1, 40, '委託品', 1, 1, 1, 1, 1, 1),
  (1, 50, '非課税', 2, 2, 1, 1, 1, 0);
