@@ -30,6 +30,27 @@ Friend Class ModalAnswer
                                     Select(Function(fi) CStr(fi.GetValue(frm))))
     End Function
 
+    ''' <summary>一覧の画面 T で、列 strCol が objValue の行を選び「選択」を押す</summary>
+    Public Shared Sub Pick(Of T As Form)(ByVal strCol As String, ByVal objValue As Object)
+        Answer(Of T)(Sub(f)
+                         Dim ctls = fncControls(f)
+                         Dim grd As DataGridView = ctls.OfType(Of DataGridView)().First()
+                         Dim row As DataGridViewRow = grd.Rows.Cast(Of DataGridViewRow)().
+                             First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)(strCol)) = CStr(objValue))
+                         grd.CurrentCell = row.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                         ctls.OfType(Of Button)().First(Function(b) b.Text = "選択").PerformClick()
+                     End Sub)
+    End Sub
+
+    Private Shared Function fncControls(ByVal ctl As Control) As IEnumerable(Of Control)
+        Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(fncControls(c)))
+    End Function
+
+    ''' <summary>答えの登録が無くてもモーダル画面を見張る（止まらないように）</summary>
+    Public Shared Sub Watch()
+        mtmrAnswer.Start()
+    End Sub
+
     Private Shared Sub Enqueue(ByVal fncMatch As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         mqueAnswer.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(fncMatch, act))
         mtmrAnswer.Start()
@@ -42,7 +63,7 @@ Friend Class ModalAnswer
         frmModal.Owner = Nothing
         If mqueAnswer.Count = 0 Then
             mfrmLast = frmModal
-            Unanswered.Add(frmModal.Text)
+            Unanswered.Add(frmModal.Text & ":" & fncMessageText(frmModal))
             frmModal.DialogResult = DialogResult.Cancel
         ElseIf mqueAnswer.Peek().Key.Invoke(frmModal) Then
             mfrmLast = frmModal

@@ -17,6 +17,7 @@ Friend Module UserKeys
         Dim pnt As Point = frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 10))
         Dim lngWindow As Long = frm.Handle.ToInt64()
         Dim ctx As New ApplicationContext()
+        ModalAnswer.Watch()
         Dim thr As New Threading.Thread(
             Sub()
                 subXdotool($"mousemove {pnt.X} {pnt.Y}")
