@@ -57,6 +57,8 @@ Friend Class ModalAnswer
     End Sub
 
     Private Shared Sub mtmrAnswer_Tick(sender As Object, e As EventArgs) Handles mtmrAnswer.Tick
+        '同じダイアログ（使い回しの画面）が次に開いたときにも答えられるように
+        If mfrmLast IsNot Nothing AndAlso Not mfrmLast.Visible Then mfrmLast = Nothing
         Dim frmModal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
         If frmModal Is Nothing OrElse frmModal Is mfrmLast Then Return
         '閉じたダイアログの後始末（Mono のファイナライザー）が閉じた持ち主の画面に触れないように

@@ -12,7 +12,7 @@ Friend Module UserKeys
         End Using
     End Sub
 
-    ''' <summary>画面 frm にキーを送る。"t:文字" は文字の入力、ほかは xdotool のキー名（Return, F12, shift+F5 ...）。</summary>
+    ''' <summary>画面 frm にキーを送る。"t:文字" は文字の入力、"c:窓 X Y" は窓（Handle）の中の位置のクリック、ほかは xdotool のキー名（Return, F12, shift+F5 ...）。</summary>
     Public Sub subKeys(ByVal frm As Form, ParamArray strKeys() As String)
         Dim pnt As Point = frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 10))
         Dim lngWindow As Long = frm.Handle.ToInt64()
@@ -26,6 +26,8 @@ Friend Module UserKeys
                 For Each strKey In strKeys
                     If strKey.StartsWith("t:") Then
                         subXdotool($"type --delay 20 ""{strKey.Substring(2)}""")
+                    ElseIf strKey.StartsWith("c:") Then
+                        subXdotool($"mousemove --window {strKey.Substring(2)} click 1")
                     Else
                         subXdotool($"key {strKey}")
                     End If
