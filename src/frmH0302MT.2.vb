@@ -597,8 +597,8 @@ Partial Public Class frmH0302MT
             .mudtT = gudtGoukei
         End With
 
-        ' Kinds 1 and 6 are transfer kinds.
-        intIdouDenp = cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 6
+        ' Indexes 1 (02 返品) and 5 (12 現金返品) are transfer kinds.
+        intIdouDenp = cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 5
 
         Dim intTenpo As Integer = fncCheck_CInt(txtTenpo.Text)
         ' Only new slips of a transfer kind whose store is in the 800s take this route. Within it
