@@ -31,6 +31,9 @@ Public Class LookupTest
 
     <Fact>
     Public Sub 担当者変更はパスワードの後ヘッダーに出る()
+        '終わると担当者が初期設定に書き戻されるので、元に戻す
+        Dim strIni As String = IO.Path.Combine(Application.StartupPath, "INI", "初期設定.xml")
+        Dim strBack As String = IO.File.ReadAllText(strIni)
         Dim frm As frmH0302MT = fncOpen()
         ModalAnswer.Pick(Of frmMASTER_GET.mfrmMASTER_GET)("CD", 2)
         ModalAnswer.Answer(Of cls共通.mFrmPassWord)(Sub(f)
@@ -41,6 +44,7 @@ Public Class LookupTest
         Assert.Equal("00002", frm.CntHP.mcntHP_NAME(8))
         Assert.Equal(fncGetNM_MyTable(gdtbTANTO, 2), frm.CntHP.mcntHP_NAME(9))
         frm.Close()
+        IO.File.WriteAllText(strIni, strBack)
         Assert.Empty(ModalAnswer.Unanswered)
     End Sub
 

@@ -17,6 +17,8 @@ Friend Module UserKeys
         Dim pnt As Point = frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 10))
         Dim lngWindow As Long = frm.Handle.ToInt64()
         Dim ctx As New ApplicationContext()
+        Dim ctlEnd As New Control()     'キーの途中で画面が閉じても、ループを終える知らせが届くように
+        ctlEnd.CreateControl()
         ModalAnswer.Watch()
         Dim thr As New Threading.Thread(
             Sub()
@@ -33,10 +35,11 @@ Friend Module UserKeys
                     End If
                     Threading.Thread.Sleep(400)
                 Next
-                frm.BeginInvoke(New Action(AddressOf ctx.ExitThread))
+                ctlEnd.BeginInvoke(New Action(AddressOf ctx.ExitThread))
             End Sub)
         thr.Start()
         Application.Run(ctx)
+        ctlEnd.Dispose()
     End Sub
 
 End Module
