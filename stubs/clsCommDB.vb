@@ -267,6 +267,32 @@ Namespace clsCommDB
         Friend Function fncStr(ByVal row As DataRow, ByVal strCol As String) As String
             Return If(row.IsNull(strCol), "", CStr(row(strCol)))
         End Function
+
+        ''' <summary>伝票のデータクラス（clsSITZ・clsIDOT・clsHACY）の値（NULL は 0 / 空白）と、書く文字（空は空白 1 文字）</summary>
+        Friend Function fncStr(ByVal str As String) As String
+            If String.IsNullOrEmpty(str) Then Return " "
+            Return str
+        End Function
+
+        Friend Function fncInt(ByVal obj As Object) As Integer
+            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
+            Return CInt(obj)
+        End Function
+
+        Friend Function fncLng(ByVal obj As Object) As Long
+            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
+            Return CLng(obj)
+        End Function
+
+        Friend Function fncDec(ByVal obj As Object) As Decimal
+            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
+            Return CDec(obj)
+        End Function
+
+        Friend Function fncText(ByVal obj As Object) As String
+            If obj Is Nothing OrElse IsDBNull(obj) Then Return " "
+            Return CStr(obj)
+        End Function
     End Module
 
 End Namespace

@@ -3,6 +3,7 @@
 ' 仕入で受けた数量（SIKOSU）・仕入日・仕入伝票番号・仕入完了日（SIENDDATE）を書き戻す。
 ' 発注そのものは他のプログラムが書く。
 Imports Oracle.DataAccess.Client
+Imports clsCommDB.MasterRead
 
 Namespace clsHACY
 
@@ -261,30 +262,6 @@ Namespace clsHACY
             Return cmd
         End Function
 
-        Private Function fncStr(ByVal str As String) As String
-            If String.IsNullOrEmpty(str) Then Return " "
-            Return str
-        End Function
-
-        Private Function fncInt(ByVal obj As Object) As Integer
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CInt(obj)
-        End Function
-
-        Private Function fncLng(ByVal obj As Object) As Long
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CLng(obj)
-        End Function
-
-        Private Function fncDec(ByVal obj As Object) As Decimal
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CDec(obj)
-        End Function
-
-        Private Function fncText(ByVal obj As Object) As String
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return " "
-            Return CStr(obj)
-        End Function
 #End Region
 
     End Class

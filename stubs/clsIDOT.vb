@@ -3,6 +3,7 @@
 ' 代替を通して読み書きする。伝票のキーは 会社・処理日付・店舗（出荷）・区分・伝票日付・伝票番号・SEQ、
 ' 入荷店舗は ATEN。削除は論理削除（DELDATE に削除日）。
 Imports Oracle.DataAccess.Client
+Imports clsCommDB.MasterRead
 
 Namespace clsIDOT
 
@@ -386,30 +387,6 @@ Namespace clsIDOT
             Return cmd
         End Function
 
-        Private Function fncStr(ByVal str As String) As String
-            If String.IsNullOrEmpty(str) Then Return " "
-            Return str
-        End Function
-
-        Private Function fncInt(ByVal obj As Object) As Integer
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CInt(obj)
-        End Function
-
-        Private Function fncLng(ByVal obj As Object) As Long
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CLng(obj)
-        End Function
-
-        Private Function fncDec(ByVal obj As Object) As Decimal
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CDec(obj)
-        End Function
-
-        Private Function fncText(ByVal obj As Object) As String
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return " "
-            Return CStr(obj)
-        End Function
 #End Region
 
     End Class

@@ -3,6 +3,7 @@
 ' 伝票のキーは 会社・処理日付・店舗・区分・仕入先・伝票日付・伝票番号・SEQ。
 ' 削除は論理削除（DELDATE に削除日）で、DELDATE = 0 の伝票だけが読込・検索・印刷の対象になる。
 Imports Oracle.DataAccess.Client
+Imports clsCommDB.MasterRead
 
 Namespace clsSITZ
 
@@ -637,30 +638,6 @@ Namespace clsSITZ
         End Function
 
         ' 空の文字は ' ' で保存する（読込側の NVL(..., ' ') と同じ）
-        Private Function fncStr(ByVal str As String) As String
-            If String.IsNullOrEmpty(str) Then Return " "
-            Return str
-        End Function
-
-        Private Function fncInt(ByVal obj As Object) As Integer
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CInt(obj)
-        End Function
-
-        Private Function fncLng(ByVal obj As Object) As Long
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CLng(obj)
-        End Function
-
-        Private Function fncDec(ByVal obj As Object) As Decimal
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return 0
-            Return CDec(obj)
-        End Function
-
-        Private Function fncText(ByVal obj As Object) As String
-            If obj Is Nothing OrElse IsDBNull(obj) Then Return " "
-            Return CStr(obj)
-        End Function
 #End Region
 
     End Class
