@@ -3,9 +3,9 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export DEBIAN_FRONTEND=noninteractive
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v pg_ctlcluster >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xdotool >/dev/null || ! command -v pg_ctlcluster >/dev/null; then
   apt-get update -qq
-  apt-get install -y -qq mono-devel libgdiplus xvfb fonts-ipafont-gothic postgresql >/dev/null
+  apt-get install -y -qq mono-devel libgdiplus xvfb xdotool fonts-ipafont-gothic postgresql >/dev/null
 fi
 bash stubs/db/setup.sh
 dotnet build tests/H0302NZ.Tests/H0302NZ.Tests.vbproj -c Release -nologo -v q
