@@ -55,4 +55,35 @@ Public Class EosTest
         Assert.Empty(ModalAnswer.Unanswered)
     End Sub
 
+    <Fact>
+    Public Sub 発注から受けた伝票の数量を変えると発注の入荷数と完了日も変わる()
+        Dim frm As New frmH0302MT()
+        frm.Show()
+        Application.DoEvents()
+        Dim frmEOS As New frmH0301MT()
+        frmEOS.Show()
+        Application.DoEvents()
+        frmEOS.txtSiire.Focus()
+        subKeys(frmEOS, "ctrl+a", "t:2", "Return")
+        subPick(7002, New List(Of Integer))
+        frmEOS.txtDenp.Focus()
+        subKeys(frmEOS, "Return")
+        Dim intDenp As Integer = CInt(frmEOS.txtDenp.Text)
+        frmEOS.mrsMeisai.CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(0, "TEISEI")
+        subKeys(frmEOS, "ctrl+a", "t:5", "Return", "F12")               '12 のうち 5
+        frmEOS.Close()
+        Dim strHacyu As String = " FROM HACYU WHERE KAISYA = 1 AND DENP = 7002 AND GYO = 1"
+        Assert.Equal((5D, 0), (CDec(NewSlipTest.fncScalar("SELECT SIKOSU" & strHacyu)), CInt(NewSlipTest.fncScalar("SELECT SIENDDATE" & strHacyu))))
+
+        frm.txtSiire.Focus()
+        ChangeDeleteTest.subLoad(frm, "F7", intDenp)
+        Assert.True(frm.lblHDenpNM.Visible)
+        frm.mrsMeisai.CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(0, "KOSU")
+        subKeys(frm, "t:12", "Return", "F12")
+        Assert.Equal(12D, CDec(NewSlipTest.fncScalar("SELECT SIKOSU" & strHacyu)))
+        Assert.NotEqual(0, CInt(NewSlipTest.fncScalar("SELECT SIENDDATE" & strHacyu)))
+        frm.Close()
+        Assert.Empty(ModalAnswer.Unanswered)
+    End Sub
+
 End Class
