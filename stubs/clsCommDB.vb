@@ -293,6 +293,27 @@ Namespace clsCommDB
             If obj Is Nothing OrElse IsDBNull(obj) Then Return " "
             Return CStr(obj)
         End Function
+
+        ' 処理日時（clsCommDB のシステム日付、読めなければこの機械の時計）
+        Friend Sub subNow(ByVal objCommDB As mclsCommDB, ByRef intDate As Integer, ByRef intTime As Integer)
+            If objCommDB IsNot Nothing AndAlso objCommDB.pfcGetSysdate() Then
+                intDate = objCommDB.mintSYSDATE
+                intTime = objCommDB.mintSYSDATE_Time
+            Else
+                intDate = CInt(Now.ToString("yyyyMMdd"))
+                intTime = CInt(Now.ToString("HHmmss"))
+            End If
+        End Sub
+
+        ' 失敗した SQL をログへ（ログが書けなくても処理は続ける）
+        Friend Sub subLogErr(ByVal objCommDB As mclsCommDB, ByVal strPGMID As String, ByVal strSQL As String, ByVal ex As Exception)
+            If objCommDB IsNot Nothing Then
+                Try
+                    objCommDB.psbログ出力ERR(strPGMID, strSQL, ex)
+                Catch
+                End Try
+            End If
+        End Sub
     End Module
 
 End Namespace

@@ -133,7 +133,7 @@ Namespace clsHACY
                 Next
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -149,7 +149,7 @@ Namespace clsHACY
             Dim trn As OracleTransaction = Nothing
             Try
                 Dim intDate As Integer, intTime As Integer
-                subGetNow(intDate, intTime)
+                subNow(mobjcommDB, intDate, intTime)
                 trn = mcnnMate.BeginTransaction()
                 For i As Integer = 1 To Math.Min(mintM_udt_Max, mudtM.Length - 1)
                     With mudtM(i)
@@ -169,7 +169,7 @@ Namespace clsHACY
                     If trn IsNot Nothing Then trn.Rollback()
                 Catch
                 End Try
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -180,12 +180,12 @@ Namespace clsHACY
                                    " KOSDATE = :KOSDATE, KOSTIME = :KOSTIME" & fncKeyWhere()
             Try
                 Dim intDate As Integer, intTime As Integer
-                subGetNow(intDate, intTime)
+                subNow(mobjcommDB, intDate, intTime)
                 Dim objPrm() As Object = {"DELDATE", intDate, "TNMTNO", mintTNMTNO, "PGMID", fncStr(mstrPGMID),
                                           "KOSDATE", intDate, "KOSTIME", intTime}
                 Return fncExec(Nothing, strSQL, objPrm.Concat(fncKeyParams()).ToArray()) > 0
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -202,7 +202,7 @@ Namespace clsHACY
                 adp.Fill(dtb)
                 Return dtb.Rows.Count
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return -1
             End Try
         End Function
@@ -220,25 +220,6 @@ Namespace clsHACY
                                      "SIIRE", .intSIIRE, "DENP", .intDENP}
             End With
         End Function
-
-        Private Sub subGetNow(ByRef intDate As Integer, ByRef intTime As Integer)
-            If mobjcommDB IsNot Nothing AndAlso mobjcommDB.pfcGetSysdate() Then
-                intDate = mobjcommDB.mintSYSDATE
-                intTime = mobjcommDB.mintSYSDATE_Time
-            Else
-                intDate = CInt(Now.ToString("yyyyMMdd"))
-                intTime = CInt(Now.ToString("HHmmss"))
-            End If
-        End Sub
-
-        Private Sub subLog(ByVal strSQL As String, ByVal ex As Exception)
-            If mobjcommDB IsNot Nothing Then
-                Try
-                    mobjcommDB.psbログ出力ERR(mstrPGMID, strSQL, ex)
-                Catch
-                End Try
-            End If
-        End Sub
 
         Private Function fncExec(ByVal trn As OracleTransaction, ByVal strSQL As String, ByVal objPrm() As Object) As Integer
             Dim cmd As OracleCommand = fncCommand(strSQL, objPrm)

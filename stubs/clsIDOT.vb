@@ -94,7 +94,7 @@ Namespace clsIDOT
         ''' </summary>
         Public Function FncIdotz_Insert_Syori() As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 mtrnOracle = mcnnMate.BeginTransaction()
                 Dim dtb As DataTable = fncRead("SELECT MAX(SEQ) AS SEQ FROM IDOTZ WHERE KAISYA = :KAISYA", "KAISYA", mintKaisya)
                 mudtKey.intSEQ = fncInt(dtb.Rows(0)("SEQ")) + 1
@@ -114,7 +114,7 @@ Namespace clsIDOT
         ''' </summary>
         Public Function FncIdotz_Update_Syori() As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 mtrnOracle = mcnnMate.BeginTransaction()
                 If fncExec("DELETE FROM IDOTZ" & fncKeyWhere(), fncKeyParams()) = 0 Then
                     mtrnOracle.Rollback()
@@ -138,12 +138,12 @@ Namespace clsIDOT
             Dim strSQL As String = "UPDATE IDOTZ SET DELDATE = :DELDATE, KOSDATE = :KOSDATE, KOSTIME = :KOSTIME," &
                                    " TNMTNO = :TNMTNO, PGMID = :PGMID" & fncKeyWhere()
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 Dim objSet() As Object = {"DELDATE", mintNowDate, "KOSDATE", mintNowDate, "KOSTIME", mintNowTime,
                                           "TNMTNO", mintTNMTNO, "PGMID", fncStr(mstrPGMID)}
                 Return fncExec(strSQL, objSet.Concat(fncKeyParams()).ToArray()) > 0
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -157,7 +157,7 @@ Namespace clsIDOT
             Try
                 Return fncInt(fncRead(strSQL, fncFindParams()).Rows(0)("CNT"))
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return -1
             End Try
         End Function
@@ -176,7 +176,7 @@ Namespace clsIDOT
                 mudtKey.intSEQ = fncInt(dtb.Rows(0)("SEQ"))
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -242,7 +242,7 @@ Namespace clsIDOT
                 Next
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -338,32 +338,13 @@ Namespace clsIDOT
             Return lst.ToArray()
         End Function
 
-        Private Sub subGetNow()
-            If mobjcommDB IsNot Nothing AndAlso mobjcommDB.pfcGetSysdate() Then
-                mintNowDate = mobjcommDB.mintSYSDATE
-                mintNowTime = mobjcommDB.mintSYSDATE_Time
-            Else
-                mintNowDate = CInt(Now.ToString("yyyyMMdd"))
-                mintNowTime = CInt(Now.ToString("HHmmss"))
-            End If
-        End Sub
-
         Private Sub subRollback(ByVal strWhere As String, ByVal ex As Exception)
             Try
                 If mtrnOracle IsNot Nothing Then mtrnOracle.Rollback()
             Catch
             End Try
             mtrnOracle = Nothing
-            subLog(strWhere, ex)
-        End Sub
-
-        Private Sub subLog(ByVal strSQL As String, ByVal ex As Exception)
-            If mobjcommDB IsNot Nothing Then
-                Try
-                    mobjcommDB.psbログ出力ERR(mstrPGMID, strSQL, ex)
-                Catch
-                End Try
-            End If
+            subLogErr(mobjcommDB, mstrPGMID, strWhere, ex)
         End Sub
 
         Private Function fncExec(ByVal strSQL As String, ByVal ParamArray objPrm() As Object) As Integer

@@ -139,7 +139,7 @@ Namespace clsSITZ
         ''' <summary>伝票（ヘッダー・明細・バラ明細）を新しい SEQ で登録して確定する。</summary>
         Public Function FncSITZ_Insert_Syori() As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 mtrnOracle = mcnnMate.BeginTransaction()
                 subInsert(fncNextSEQ())
                 mtrnOracle.Commit()
@@ -159,7 +159,7 @@ Namespace clsSITZ
         ''' </summary>
         Public Function FncSITZ_Insert_NonCmmit(ByVal intSEQ As Integer) As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 If mtrnOracle Is Nothing Then
                     mtrnOracle = mcnnMate.BeginTransaction()
                 End If
@@ -179,7 +179,7 @@ Namespace clsSITZ
         ''' </summary>
         Public Function FncSITZ_Update_Syori() As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 mtrnOracle = mcnnMate.BeginTransaction()
                 mudtT.intGYO = fncLineCount()
                 ' 連動した移動伝票（EXDATE）と支払関係の項目はこの画面が扱わないので、伝票の値のまま残す
@@ -217,7 +217,7 @@ Namespace clsSITZ
                 fncExec(strSQL, "PGMID", fncStr(mstrPGMID), "KAISYA", mintKaisya, "TNMTNO", intTNMTNO)
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -230,7 +230,7 @@ Namespace clsSITZ
         ''' </summary>
         Public Function FncSITZ_Delete_Syori(Optional ByVal blnCommit As Boolean = True) As Boolean
             Try
-                subGetNow()
+                subNow(mobjcommDB, mintNowDate, mintNowTime)
                 mtrnOracle = mcnnMate.BeginTransaction()
                 Dim objSet() As Object = {"DELDATE", mintNowDate, "KOSDATE", mintNowDate, "KOSTIME", mintNowTime,
                                           "TNMTNO", mintTNMTNO, "PGMID", fncStr(mstrPGMID)}
@@ -267,7 +267,7 @@ Namespace clsSITZ
                 Dim dtb As DataTable = fncRead(strSQL, fncFindParams())
                 Return fncInt(dtb.Rows(0)("CNT"))
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return -1
             End Try
         End Function
@@ -289,7 +289,7 @@ Namespace clsSITZ
                 End With
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -355,7 +355,7 @@ Namespace clsSITZ
                 Next
                 Return True
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return False
             End Try
         End Function
@@ -372,7 +372,7 @@ Namespace clsSITZ
                 adp.Fill(dtb)
                 Return dtb.Rows.Count
             Catch ex As Exception
-                subLog(strSQL, ex)
+                subLogErr(mobjcommDB, mstrPGMID, strSQL, ex)
                 Return -1
             End Try
         End Function
@@ -559,33 +559,13 @@ Namespace clsSITZ
             Return lst.ToArray()
         End Function
 
-        ' 処理日時（clsCommDB のシステム日付）
-        Private Sub subGetNow()
-            If mobjcommDB IsNot Nothing AndAlso mobjcommDB.pfcGetSysdate() Then
-                mintNowDate = mobjcommDB.mintSYSDATE
-                mintNowTime = mobjcommDB.mintSYSDATE_Time
-            Else
-                mintNowDate = CInt(Now.ToString("yyyyMMdd"))
-                mintNowTime = CInt(Now.ToString("HHmmss"))
-            End If
-        End Sub
-
         Private Sub subRollback(ByVal strWhere As String, ByVal ex As Exception)
             Try
                 If mtrnOracle IsNot Nothing Then mtrnOracle.Rollback()
             Catch
             End Try
             mtrnOracle = Nothing
-            subLog(strWhere, ex)
-        End Sub
-
-        Private Sub subLog(ByVal strSQL As String, ByVal ex As Exception)
-            If mobjcommDB IsNot Nothing Then
-                Try
-                    mobjcommDB.psbログ出力ERR(mstrPGMID, strSQL, ex)
-                Catch
-                End Try
-            End If
+            subLogErr(mobjcommDB, mstrPGMID, strWhere, ex)
         End Sub
 
         ' INSERT 文（列名 → :列名）
