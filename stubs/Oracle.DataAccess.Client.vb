@@ -1,8 +1,8 @@
 ' 代替（stand-in）: Oracle.DataAccess.Client（Oracle の ADO.NET ドライバ）の代わりに、
-' Npgsql 4.1 で PostgreSQL へつなぐ小さな接続・コマンド・リーダー。
+' Npgsql 5.0 で PostgreSQL へつなぐ小さな接続・コマンド・リーダー。
 ' プログラムが組み立てる Oracle の SQL は、実行直前に PostgreSQL 向けに書き換える：
 '   (+) の外部結合 → LEFT JOIN、SYSDATE → LOCALTIMESTAMP、名前.NEXTVAL → nextval('名前')。
-'   NVL / DECODE / DUAL はスキーマ（src/DB/01_master.sql）が用意する。
+'   NVL / DECODE / DUAL は stubs/db/oracle.sql が用意する。
 ' :NAME の埋め込み値は型を付けずに（unknown として）送るので、'12' も数値の列と比べられる。
 ' 結果の列名は Oracle と同じく大文字で返す。
 Imports System.Globalization
@@ -82,7 +82,7 @@ Namespace Oracle.DataAccess.Client
             If State <> ConnectionState.Open Then
                 Throw New InvalidOperationException("接続が開いていません。")
             End If
-            mtrnNow = New OracleTransaction(Me, mcnnPg.BeginTransaction())
+            mtrnNow = New OracleTransaction(mcnnPg.BeginTransaction())
             Return mtrnNow
         End Function
 
@@ -113,20 +113,12 @@ Namespace Oracle.DataAccess.Client
     Public Class OracleTransaction
         Implements IDisposable
 
-        Private ReadOnly mcnn As OracleConnection
         Friend ReadOnly mtrnPg As NpgsqlTransaction
         Friend mblnDone As Boolean = False
 
-        Friend Sub New(ByVal cnn As OracleConnection, ByVal trn As NpgsqlTransaction)
-            mcnn = cnn
+        Friend Sub New(ByVal trn As NpgsqlTransaction)
             mtrnPg = trn
         End Sub
-
-        Public ReadOnly Property Connection As OracleConnection
-            Get
-                Return mcnn
-            End Get
-        End Property
 
         Public Sub Commit()
             mtrnPg.Commit()
@@ -175,12 +167,6 @@ Namespace Oracle.DataAccess.Client
             mlst.Clear()
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mlst.Count
-            End Get
-        End Property
-
         Friend ReadOnly Property Items As List(Of OracleParameter)
             Get
                 Return mlst
@@ -201,10 +187,6 @@ Namespace Oracle.DataAccess.Client
         Public ReadOnly Property Parameters As New OracleParameterCollection
 
         Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal sql As String)
-            CommandText = sql
         End Sub
 
         Public Sub New(ByVal sql As String, ByVal conn As OracleConnection)
@@ -367,41 +349,11 @@ Namespace Oracle.DataAccess.Client
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal i As Integer) As Object
-            Get
-                Return CurrentRow(i)
-            End Get
-        End Property
-
-        Public Function GetValue(ByVal i As Integer) As Object
-            Return CurrentRow(i)
-        End Function
-
-        Public Function IsDBNull(ByVal i As Integer) As Boolean
-            Return CurrentRow.IsNull(i)
-        End Function
-
-        Public ReadOnly Property FieldCount As Integer
-            Get
-                Return mdtb.Columns.Count
-            End Get
-        End Property
-
-        Public Function GetName(ByVal i As Integer) As String
-            Return mdtb.Columns(i).ColumnName
-        End Function
-
         Public Function GetOrdinal(ByVal name As String) As Integer
             Dim i As Integer = mdtb.Columns.IndexOf(name)
             If i < 0 Then Throw New IndexOutOfRangeException("列 " & name & " はありません。")
             Return i
         End Function
-
-        Public ReadOnly Property HasRows As Boolean
-            Get
-                Return mdtb.Rows.Count > 0
-            End Get
-        End Property
 
         Public ReadOnly Property IsClosed As Boolean
             Get
@@ -426,10 +378,6 @@ Namespace Oracle.DataAccess.Client
 
         Public Sub New(ByVal cmd As OracleCommand)
             mcmd = cmd
-        End Sub
-
-        Public Sub New(ByVal sql As String, ByVal conn As OracleConnection)
-            mcmd = New OracleCommand(sql, conn)
         End Sub
 
         Public Function Fill(ByVal table As DataTable) As Integer

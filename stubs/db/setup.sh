@@ -1,6 +1,6 @@
 #!/bin/sh
 # H0302NZ: PostgreSQL 15 を（なければ入れて）起動し、データベース h0302nz を作り直して、
-# スキーマ src/DB/*.sql（名前順）と見本データ stubs/db/sample*.sql を読み込む。
+# Oracle の関数と表 stubs/db/oracle.sql、スキーマ src/DB/*.sql（名前順）と見本データ stubs/db/sample*.sql を読み込む。
 # 何度でも実行できる（毎回データベースを消して作り直す）。root で実行する（root 以外は sudo を使う）。
 set -eu
 export LC_ALL=C
@@ -62,12 +62,13 @@ DROP DATABASE IF EXISTS $DB_NAME WITH (FORCE);
 CREATE DATABASE $DB_NAME OWNER $DB_USER TEMPLATE template0 ENCODING 'UTF8' LC_COLLATE 'C' LC_CTYPE 'C';
 SQL
 
-# 4. スキーマと見本データを、プログラムと同じユーザーで（127.0.0.1 経由で）読み込む
+# 4. Oracle の関数と表、スキーマと見本データを、プログラムと同じユーザーで（127.0.0.1 経由で）読み込む
 load() {
     echo "setup: loading $1"
     PGCLIENTENCODING=UTF8 PGPASSWORD=$DB_PASS psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U $DB_USER -d $DB_NAME \
         -f "$1" </dev/null >/dev/null
 }
+load "$HERE/oracle.sql"
 for f in "$ROOT"/src/DB/*.sql; do
     load "$f"
 done

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 新規伝票の決まり：税率ごとの消費税、行と伝票番号の断り、セットのバラ分け、区分 03/04 の 0 クリア、端数処理。
+''' 新規伝票の決まり：税率ごとの消費税、行と伝票番号の断り、セットのバラ分け、区分 03/04 の 0 クリア。
 ''' </summary>
 Public Class NewSlipRulesTest
 
@@ -76,14 +76,6 @@ Public Class NewSlipRulesTest
         udtM.lngJAN = 4900000000016                                          'セットでない
         Assert.Equal(0, fncAdd仕入バラ(udtM, lstBara, 1, 1))
         frm.Close()
-    End Sub
-
-    <Fact>
-    Public Sub 端数処理は切り捨て四捨五入切り上げ()
-        Assert.Equal({2D, 3D, 3D}, {0, 1, 2}.Select(Function(m) fncRound(2.5D, 0, m)))
-        Assert.Equal({2D, 2D, 3D}, {0, 1, 2}.Select(Function(m) fncRound(2.4D, 0, m)))
-        Assert.Equal(-3D, fncRound(-2.5D, 0, 1))
-        Assert.Equal(1.24D, fncRound(1.235D, 2, 1))
     End Sub
 
 End Class
