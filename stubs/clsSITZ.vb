@@ -174,8 +174,9 @@ Namespace clsSITZ
 
 #Region "変更"
         ''' <summary>
-        ''' 読み込んだ伝票（mudtKey、SEQ を含む）のヘッダーを書き換え（連動した移動伝票の SEQ と支払関係の
-        ''' 項目はそのまま）、明細とバラ明細を入れ替えて確定する。該当の伝票が無ければ False。
+        ''' 読み込んだ伝票（mudtKey の 会社・処理日付・店舗・区分・仕入先・SEQ で探す。伝票日付と伝票番号は
+        ''' 変更画面で変えられるので、新しい値を書く）のヘッダーを書き換え（連動した移動伝票の SEQ と
+        ''' 支払関係の項目はそのまま）、明細とバラ明細を入れ替えて確定する。該当の伝票が無ければ False。
         ''' </summary>
         Public Function FncSITZ_Update_Syori() As Boolean
             Try
@@ -189,14 +190,15 @@ Namespace clsSITZ
                 For i As Integer = 0 To objHead.Length - 2 Step 2
                     If strCols.Contains(CStr(objHead(i))) Then lstSet.AddRange(New Object() {objHead(i), objHead(i + 1)})
                 Next
-                Dim intCount As Integer = fncExec("UPDATE SITZT SET " & fncSetList(strCols) & fncKeyWhere(),
+                Dim strWhere As String = fncKeyWhere().Replace(" AND DDATE = :DDATE AND DENP = :DENP", "")
+                Dim intCount As Integer = fncExec("UPDATE SITZT SET DDATE = :DDATE, DENP = :DENP, " & fncSetList(strCols) & strWhere,
                                                   fncConcat(lstSet.ToArray(), fncKeyParams(mudtKey.intSEQ)))
                 If intCount = 0 Then
                     mtrnOracle.Rollback()
                     mtrnOracle = Nothing
                     Return False
                 End If
-                fncExec("DELETE FROM SITZM" & fncKeyWhere(), fncKeyParams(mudtKey.intSEQ))
+                fncExec("DELETE FROM SITZM" & strWhere, fncKeyParams(mudtKey.intSEQ))
                 subInsertLines(mudtKey.intSEQ)
                 mtrnOracle.Commit()
                 mtrnOracle = Nothing

@@ -21,17 +21,23 @@ Public Class ChangeDeleteTest
     End Sub
 
     <Fact>
-    Public Sub 伝票を番号で読み数量を変えて保存し削除する()
+    Public Sub 伝票を番号で読み伝票日付と数量を変えて保存し削除する()
         Dim intDenp As Integer
         Dim frm As frmH0302MT = fncSaveSlip(3, intDenp)
         Dim strLine As String = " FROM SITZM WHERE KAISYA = 1 AND BGYO = 0 AND DENP = " & intDenp
+        Dim dtmDDate As Date = Today.AddDays(-1)
 
         subLoad(frm, "F7", intDenp)
         Assert.Equal(3D, CDec(frm.mrsMeisai(0, "KOSU").Value))
+        subKeys(frm, $"c:{frm.txtDDate.Handle.ToInt64()} 10 5", "ctrl+a", "t:" & Format(dtmDDate, "yyyy/MM/dd"), "Return")
+        frm.mrsMeisai.Focus()
         frm.mrsMeisai.CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(0, "KOSU")
         subKeys(frm, "t:5", "Return", "F12")
         Assert.Equal(5D, CDec(NewSlipTest.fncScalar("SELECT KOSU" & strLine)))
         Assert.Equal(5D, CDec(NewSlipTest.fncScalar("SELECT TKOSU FROM SITZT WHERE KAISYA = 1 AND DENP = " & intDenp)))
+        Dim intDDate As Integer = CInt(Format(dtmDDate, "yyyyMMdd"))
+        Assert.Equal(intDDate, CInt(NewSlipTest.fncScalar("SELECT DDATE FROM SITZT WHERE KAISYA = 1 AND DENP = " & intDenp)))
+        Assert.Equal(intDDate, CInt(NewSlipTest.fncScalar("SELECT DDATE" & strLine)))
 
         subLoad(frm, "F8", intDenp)
         Assert.Equal(5D, CDec(frm.mrsMeisai(0, "KOSU").Value))
