@@ -285,9 +285,6 @@ Partial Public Class frmH0302MT
         lblTenpoNM.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex)("NM").ToString()
         lngDisplayName = lblTenpoNM.Width
 
-        cboTenpo.Width = cboTenpo.Width - lngDisplayName
-        txtSiire.Focus()
-
     End Sub
 #End Region
 
@@ -379,9 +376,6 @@ Partial Public Class frmH0302MT
 
         End If
 
-        cboTanto.Width = cboTanto.Width - lblTantoNM.Width
-        txtBiko.Focus()
-
     End Sub
 #End Region
 
@@ -448,13 +442,6 @@ Partial Public Class frmH0302MT
 
             End If
             lblTyouaiNM.BackColor = Color.FromArgb(192, 255, 255)
-        End If
-        cboTyouai.Width = cboTyouai.Width - lblTyouaiNM.Width
-
-        If txtSDate.Enabled = True Then
-            txtSDate.Focus()
-        Else
-            txtDDate.Focus()
         End If
 
     End Sub
@@ -737,6 +724,7 @@ Partial Public Class frmH0302MT
                         DirectCast(sender, NumericUpDownEditingControl).Value = intRtn
                         mrsMeisai.Focus()
                         Call SelectionActions.MoveToNextCell.Execute(mrsMeisai)
+                        e.Handled = True
                     End If
                 End If
 

@@ -93,17 +93,45 @@ Public Class LookupTest
         Assert.Empty(ModalAnswer.Unanswered)
     End Sub
 
-    <Fact>
-    Public Sub コンボで選んだ仕入先がヘッダーに入る()
-        Dim frm As frmH0302MT = fncOpen()
-        Dim cbo As ComboBox = frm.cboSiire
+    ''' <summary>コンボの矢印を押し、一覧の intIndex 番目（0 から）を押す</summary>
+    Private Shared Sub subPick(ByVal frm As frmH0302MT, ByVal cbo As ComboBox, ByVal intIndex As Integer)
         Dim lngCbo As Long = cbo.Handle.ToInt64()
-        subKeys(frm, $"c:{lngCbo} {cbo.Width - 8} {cbo.Height \ 2}", $"c:{lngCbo} 40 {cbo.Height + cbo.ItemHeight * 3 \ 2}")    '二つ目の仕入先
-        Assert.Equal(1, cbo.SelectedIndex)
-        Dim row As DataRow = gdtbSIIRE.Rows(cbo.SelectedIndex)
+        subKeys(frm, $"c:{lngCbo} {cbo.Width - 8} {cbo.Height \ 2}", $"c:{lngCbo} 40 {cbo.Height + cbo.ItemHeight * intIndex + cbo.ItemHeight \ 2}")
+    End Sub
+
+    <Fact>
+    Public Sub コンボで選んだ店舗と仕入先と担当者がヘッダーに入り二度目も選べる()
+        Dim frm As frmH0302MT = fncOpen()
+        Dim intWidth As Integer = frm.cboTanto.Width
+        subPick(frm, frm.cboSiire, 1)                  '二つ目の仕入先
+        Assert.Equal(1, frm.cboSiire.SelectedIndex)
+        Dim row As DataRow = gdtbSIIRE.Rows(1)
         Assert.Equal(row("CD").ToString, frm.txtSiire.Text)
         Assert.Equal(row("NM").ToString, frm.lblSiireNM.Text)
+        Assert.Equal(intWidth, frm.cboTanto.Width)     '仕入先の選択は担当者のコンボを変えない
+
+        For Each intIndex As Integer In {1, 0}
+            subPick(frm, frm.cboTenpo, intIndex)
+            Assert.Equal(gdtbTENPO.Rows(intIndex)("CD").ToString, frm.txtTenpo.Text)
+            subPick(frm, frm.cboTanto, intIndex)
+            Assert.Equal(gdtbTANTO.Rows(intIndex)("CD").ToString, frm.txtTanto.Text)
+        Next
+        Assert.Equal(intWidth, frm.cboTenpo.Width)
+        Assert.Equal(intWidth, frm.cboTanto.Width)
         frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub 部門をHomeの一覧で選ぶと続けて打った数量が入る()
+        Dim frm As frmH0302MT = NewSlipTest.fncStartSlip("1")
+        ModalAnswer.Pick(Of frmMASTER_GET.mfrmMASTER_GET)("CD", 30)
+        subKeys(frm, "t:0", "Return", "Home")
+        Assert.Equal(30, CInt(frm.mrsMeisai(0, "BUMON").Value))
+        subKeys(frm, "t:3", "Return")
+        Assert.Equal(3D, CDec(frm.mrsMeisai(0, "KOSU").Value))
+        subKeys(frm, "F3")
+        frm.Close()
+        Assert.Empty(ModalAnswer.Unanswered)
     End Sub
 
 End Class
