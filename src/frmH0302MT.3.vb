@@ -494,9 +494,9 @@ Partial Public Class frmH0302MT
         strFileName = gstrAPL_PATH & C_FILE_MyXML
 
         serializer = New System.Xml.Serialization.XmlSerializer(GetType(XmlData))
-        writer = New System.IO.StreamReader(strFileName, System.Text.Encoding.Default)
         '読み込み
         Try
+            writer = New System.IO.StreamReader(strFileName, System.Text.Encoding.Default)
             mXml画面定義 = CType(serializer.Deserialize(writer), XmlData)
             writer.Close()
 
@@ -504,7 +504,7 @@ Partial Public Class frmH0302MT
             Call sub画面項目セット処理()
 
         Catch ex As Exception
-            writer.Close()
+            If writer IsNot Nothing Then writer.Close()
 
             Dim strMSG As String
             strMSG = "運用設定情報の取得エラー" & vbCrLf _

@@ -504,10 +504,10 @@ Partial Public Class frmH0302MT
         gudtGoukei.decTUKEI = decUKEI
         gudtGoukei.decTUKEIS = decUKEIS
         gudtGoukei.decTUKEIN = decUKEIN     'Key_計　満期金額（売価）
-        ' txtNEBIK and txtUnsou must hold numeric text here, because CDec raises an exception on a
-        ' blank or a non-number. Blanks are replaced with "0" only later, in subTotal_ALL.
-        gudtGoukei.decNEBIKI = CDec(txtNEBIK.Text)      '値引き
-        gudtGoukei.decSORYO = CDec(txtUnsou.Text)       '送料
+        ' Read like the tax below, so a blank or a non-number counts as 0. Blanks are replaced with
+        ' "0" on screen later, in subTotal_ALL.
+        gudtGoukei.decNEBIKI = CDec(fncCheck_CLng(txtNEBIK.Text))      '値引き
+        gudtGoukei.decSORYO = CDec(fncCheck_CLng(txtUnsou.Text))       '送料
 
         gudtGoukei.decTAXKIN = CDec(fncCheck_CLng(txtTAX.Text))   '消費税
 

@@ -282,6 +282,7 @@ Partial Public Class frmH0302MT
         If Not myReader Is Nothing Then
             If Not myReader.IsClosed Then myReader.Close()
         End If
+        cmdTmp.Dispose()
         Return lngJan
 
     End Function

@@ -635,8 +635,8 @@ Partial Public Class frmH0302MT
         Else
             cboKUBUN.ForeColor = Color.Black
             cboKUBUN.BackColor = Color.White
-            ' Going back to a normal type clears the slip date.
-            txtDDATE.Text = ""
+            ' Going back to a normal type clears the fixed slip date that a return was given.
+            If txtDDATE.Text = "2099/12/31" Then txtDDATE.Text = ""
             ' F4 and F9 are re-enabled only if F9 had been turned off.
             If mblnFkeyUse(9) = False Then
                 '各汎用Fkey設定
