@@ -23,9 +23,12 @@ Public Class frmDateIn
     End Sub
 
     Private Sub frmDateIn_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' Written back on every close; the calling screen reads these globals.
-        gstr原価DateStart = Me.txtDateStrat.Text
-        gstr原価DateEnd = Me.txtDateEnd.Text
+        ' Written back only when both dates pass the same check as the close button; the calling
+        ' screen reads these globals as dates.
+        If IsDate(Me.txtDateStrat.Text) And IsDate(Me.txtDateEnd.Text) Then
+            gstr原価DateStart = Me.txtDateStrat.Text
+            gstr原価DateEnd = Me.txtDateEnd.Text
+        End If
     End Sub
 
     Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click

@@ -653,7 +653,8 @@ Partial Public Class frmH0302MT
                 'JAN入力後Enterで戻り値がEOS
                 'EOSが戻った場合、フラグtrue
                 '-----------------------------------------------------
-                objJan = DirectCast(sender, TextBoxEditingControl).FormattedValue
+                ' Only the JAN cell has a text editor to read; the numeric cells pass End on.
+                If mrsMeisai.CurrentCell.Name = "JAN" Then objJan = DirectCast(sender, TextBoxEditingControl).FormattedValue
                 ' The End key on the JAN cell treats the entry as a part number and swaps in the
                 ' matching JAN.
                 If mrsMeisai.CurrentCell.Name = "JAN" AndAlso objJan IsNot Nothing Then
@@ -707,6 +708,7 @@ Partial Public Class frmH0302MT
                         Call SelectionActions.MoveToNextCell.Execute(mrsMeisai)
                         e.Handled = True
                     End If
+                    frmSHN.Dispose()
                 End If
 
                 '-----------------------------------------------------
@@ -741,6 +743,7 @@ Partial Public Class frmH0302MT
                         mrsMeisai.Focus()
                         Call SelectionActions.MoveToNextCell.Execute(mrsMeisai)
                     End If
+                    frmE0101.Dispose()
 
                 End If
             Case Keys.Enter
@@ -794,6 +797,7 @@ Partial Public Class frmH0302MT
                     mrsMeisai.Focus()
                     Call SelectionActions.MoveToNextCell.Execute(mrsMeisai)
                 End If
+                frmE0101.Dispose()
             Case "JAN"
                 frmSHN = New frmSYOHN_SELECT.mFrmSYOHN_SELECT
                 With frmSHN
@@ -820,6 +824,7 @@ Partial Public Class frmH0302MT
                     DirectCast(sender, TextBoxEditingControl).FormattedValue = frmSHN.mudtOutSYOHN(0).lngCD.ToString
                     Call SelectionActions.MoveToNextCell.Execute(mrsMeisai)
                 End If
+                frmSHN.Dispose()
             Case "BUMON"
                 '検索区分
                 intSearchKBN = 5

@@ -81,10 +81,6 @@ Partial Public Class frmH0302MT
                             Return -1
                         End If
                     End If
-                    ' The catalog value is stored only once a JAN is chosen, so a cancelled pick
-                    ' asks again next time.
-                    gudtMeisai(intRow + 1).strSYCATA_NM = strInput
-
                     ' A line found by catalog or JAN takes its department from the product, so
                     ' BUMON cannot be selected.
                     mrsMeisai(intRow, "BUMON").Selectable = False
@@ -103,6 +99,7 @@ Partial Public Class frmH0302MT
                     If gudtMeisai(intRow + 1).lngJAN = cataJan AndAlso
                         gudtMeisai(intRow + 1).intERR = 0 AndAlso
                         bRes = True Then
+                        gudtMeisai(intRow + 1).strSYCATA_NM = strInput
                         Return 0
                     End If
                     ' The spec cell is cleared on a JAN change unless mblnEOS is set.
@@ -123,6 +120,10 @@ Partial Public Class frmH0302MT
                             Return -1
                         End If
                     End If
+
+                    ' The catalog value is stored only once its product is accepted, so a
+                    ' cancelled pick or a rejected product asks again next time.
+                    gudtMeisai(intRow + 1).strSYCATA_NM = strInput
 
                     ' An orange error row turns GreenYellow and its error flag is cleared, but
                     ' only while lblTyouaiNM is not red.
@@ -279,14 +280,13 @@ Partial Public Class frmH0302MT
 
                     '2014/07/28 ADD -S-
                     With gudtMeisai(intRow + 1)
-                        ' Where intKIKAKCD6 is 1, only the master cost decDKINN is accepted. On a
-                        ' mismatch, Exit Select skips subCell_DKIN, so the totals keep the old
-                        ' price, and the function still returns 0.
+                        ' Where intKIKAKCD6 is 1, only the master cost decDKINN is accepted. A
+                        ' mismatch is rejected like any other bad cell, so the cell keeps the edit.
                         If .intKIKAKCD6 = 1 _
                             AndAlso .decDKINN <> CDec(e.FormattedValue) Then 'この商品は商品マスターの原価の価格以外では登録出来ません。
                             strMSG = "この商品は商品マスターの原価の価格以外では登録出来ません。"
                             MessageBox.Show(strMSG, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            Exit Select
+                            Return -1
                         End If
                     End With
                     '2014/07/28 ADD -E-

@@ -19,6 +19,12 @@ Public Class CostChangeTest
                                              End Sub)
             frm.chk原価変更.Checked = True
             Assert.Equal("2026/12/01", frm.lbl原価DateStart.Text)
+            ModalAnswer.Answer(Of frmDateIn)(Sub(f)                  '日付を消して閉じるボタンで閉じる
+                                                 f.txtDateStrat.Text = ""
+                                                 f.Close()
+                                             End Sub)
+            frm.btnDateIn.PerformClick()
+            Assert.Equal("2026/12/01", frm.lbl原価DateStart.Text)
 
             frm.mrsMeisai.Focus()
             subKeys(frm, "t:4900000000023", "Return", "t:1", "Return", "t:160", "Return", "Return", "F12")

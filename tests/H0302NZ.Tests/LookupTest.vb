@@ -71,13 +71,15 @@ Public Class LookupTest
         subKeys(frm, "t:1", "Return", "Return", "Return", "t:N-10", "End")
         Assert.Equal("4900000000078", CStr(frm.mrsMeisai(1, "JAN").Value))
         Assert.Equal("見本 のり 10枚", frm.mrsMeisai(1, "JAN_NM").Value)
+        subKeys(frm, "t:1", "Return", "Return", "Return", "t:0", "Return", "t:1", "End", "t:0", "Return")  '部門の欄の End
+        Assert.Equal(10, CInt(frm.mrsMeisai(2, "BUMON").Value))
         subKeys(frm, "F3")
         frm.Close()
         Assert.Empty(ModalAnswer.Unanswered)
     End Sub
 
     <Fact>
-    Public Sub カタログ番号が一つならそのJANになる()
+    Public Sub カタログ番号が一つならそのJANになり断った番号は次も確かめる()
         subOption(432, 1)
         Try
             Dim frm As frmH0302MT = NewSlipTest.fncStartSlip("1")
@@ -85,6 +87,17 @@ Public Class LookupTest
             subKeys(frm, "t:C-100", "Return")
             Assert.Equal("4900000000016", CStr(frm.mrsMeisai(0, "JAN").Value))
             Assert.Equal("見本 緑茶 500ml", frm.mrsMeisai(0, "JAN_NM").Value)
+
+            subKeys(frm, "F3")
+            frm.Close()
+
+            Dim lstMsg As New List(Of String)
+            frm = NewSlipTest.fncStartSlip("2")                            '仕入先の違う商品を「いいえ」で断る
+            frm.mrsMeisai.CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(0, "CATALOG")
+            ModalAnswer.Message(DialogResult.No, lstMsg)
+            ModalAnswer.Message(DialogResult.No, lstMsg)
+            subKeys(frm, "t:C-100", "Return", "Return")                     '同じ番号の二度目も尋ねる
+            Assert.Equal(2, lstMsg.Count)
             subKeys(frm, "F3")
             frm.Close()
         Finally

@@ -53,6 +53,7 @@ Friend Class ModalAnswer
 
     Private Shared Sub Enqueue(ByVal fncMatch As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         mqueAnswer.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(fncMatch, act))
+        mfrmLast = Nothing      '答えた画面が見張りの間を置かずにまた開いても答える
         mtmrAnswer.Start()
     End Sub
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 新規伝票の決まり：税率ごとの消費税、行と伝票番号の断り、セットのバラ分け、区分 03/04 の 0 クリア。
+''' 新規伝票の決まり：税率ごとの消費税、行と原価と伝票番号の断り、セットのバラ分け、区分 03/04 の 0 クリア。
 ''' </summary>
 Public Class NewSlipRulesTest
 
@@ -19,7 +19,7 @@ Public Class NewSlipRulesTest
     End Sub
 
     <Fact>
-    Public Sub 未登録の商品と委託の違う商品と既にある伝票番号は断られる()
+    Public Sub 未登録の商品と委託の違う商品とマスターと違う原価と既にある伝票番号は断られる()
         Dim lstMsg As New List(Of String)
         Dim frm As frmH0302MT = NewSlipTest.fncStartSlip("1")
         NewSlipTest.fncScalar("DELETE FROM SITZT WHERE DENP = 99001")
@@ -34,6 +34,13 @@ Public Class NewSlipRulesTest
         ModalAnswer.Message(DialogResult.OK, lstMsg)
         subKeys(frm, "ctrl+a", "t:4900000000054", "Return")
         Assert.Contains("委託商品です", lstMsg(1))
+
+        NewSlipTest.fncScalar("UPDATE SYOHN SET KIKAKCD6 = 1 WHERE CD = 4900000000078")   'マスターの原価でしか入らない商品
+        ModalAnswer.Message(DialogResult.OK, lstMsg)
+        subKeys(frm, "ctrl+a", "t:4900000000078", "Return", "t:1", "Return", "t:150", "Return")
+        NewSlipTest.fncScalar("UPDATE SYOHN SET KIKAKCD6 = 0 WHERE CD = 4900000000078")
+        Assert.Contains("原価の価格以外では登録出来ません", lstMsg(2))
+        Assert.Equal("DKIN", frm.mrsMeisai.CurrentCell.Name)
         subKeys(frm, "F3")
         frm.Close()
 
@@ -45,7 +52,7 @@ Public Class NewSlipRulesTest
         frm.txtDenp.Focus()
         ModalAnswer.Message(DialogResult.OK, lstMsg)
         subKeys(frm, "t:99001", "Return")
-        Assert.Contains("既にこの伝票はあります", lstMsg(2))
+        Assert.Contains("既にこの伝票はあります", lstMsg(3))
         Assert.False(frm.mrsMeisai.ContainsFocus)
         frm.Close()
         Assert.Empty(ModalAnswer.Unanswered)
