@@ -21,7 +21,7 @@ Partial Class frmH0301MT_設定
     Private Sub InitializeComponent()
         Me.CntFP = New cntFkeyPanel86.cntFkeyPanel86()
         Me.CntHP = New cntHaedPanel86.cntHeadPanel86()
-        Me.lblSDate = New System.Windows.Forms.Label()
+        Me.lbl区分 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -115,16 +115,16 @@ Partial Class frmH0301MT_設定
         Me.CntHP.Size = New System.Drawing.Size(804, 80)
         Me.CntHP.TabIndex = 1
         '
-        'lblSDate
+        'lbl区分
         '
-        Me.lblSDate.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.lblSDate.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.lblSDate.Location = New System.Drawing.Point(72, 120)
-        Me.lblSDate.Name = "lblSDate"
-        Me.lblSDate.Size = New System.Drawing.Size(88, 21)
-        Me.lblSDate.TabIndex = 51
-        Me.lblSDate.Text = "区分:"
-        Me.lblSDate.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lbl区分.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lbl区分.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lbl区分.Location = New System.Drawing.Point(72, 120)
+        Me.lbl区分.Name = "lbl区分"
+        Me.lbl区分.Size = New System.Drawing.Size(88, 21)
+        Me.lbl区分.TabIndex = 51
+        Me.lbl区分.Text = "区分:"
+        Me.lbl区分.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label1
         '
@@ -1338,7 +1338,7 @@ Partial Class frmH0301MT_設定
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.lblSDate)
+        Me.Controls.Add(Me.lbl区分)
         Me.Controls.Add(Me.CntHP)
         Me.Controls.Add(Me.CntFP)
         Me.Controls.Add(Me.GroupBox1)
@@ -1355,7 +1355,7 @@ Partial Class frmH0301MT_設定
     End Sub
     Friend WithEvents CntFP As cntFkeyPanel86.cntFkeyPanel86
     Friend WithEvents CntHP As cntHaedPanel86.cntHeadPanel86
-    Friend WithEvents lblSDate As System.Windows.Forms.Label
+    Friend WithEvents lbl区分 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

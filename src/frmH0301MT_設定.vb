@@ -327,13 +327,13 @@ Public Class frmH0301MT_設定
     Private Function fnc設定実行() As Boolean
 
         Dim i As Integer
-        Dim sqlstr As String = ""
+        Dim strMsg As String = ""
 
         fnc設定実行 = False
-        sqlstr = "この設定に更新してもよろしいですか？　"
+        strMsg = "この設定に更新してもよろしいですか？　"
 
         ' Any answer other than Yes leaves the entries unchanged and returns False.
-        If Windows.Forms.DialogResult.Yes <> MessageBox.Show(sqlstr, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
+        If Windows.Forms.DialogResult.Yes <> MessageBox.Show(strMsg, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             '再度処理確認
             Exit Function
         End If

@@ -47,7 +47,7 @@ Partial Class frmH0302MT
     Friend WithEvents txtTAX As NnsTextBox.NnsTextBox
     Friend WithEvents lblUNSOU As System.Windows.Forms.Label
     Friend WithEvents txtUnsou As NnsTextBox.NnsTextBox
-    Friend WithEvents ibiNEBIK As System.Windows.Forms.Label
+    Friend WithEvents lblNEBIK As System.Windows.Forms.Label
     Friend WithEvents txtNEBIK As NnsTextBox.NnsTextBox
     Friend WithEvents cboKUBUN As System.Windows.Forms.ComboBox
     Friend WithEvents pnlTAIL As System.Windows.Forms.Panel

@@ -111,21 +111,21 @@ Partial Public Class frmH0302MT
             Case 4, 9
                 ' The combo index is made 1-based. Values above 4 are shifted by 6 to pick the
                 ' report layout, so index 4 gives 5 and then 11.
-                Dim intTAxKB As Integer = cboKUBUN.SelectedIndex + 1
-                Dim blnChkSkip As Boolean = False
-                ' F4 prints with the check skipped. F9 prints with it applied. The flag goes to
+                Dim intKUBN As Integer = cboKUBUN.SelectedIndex + 1
+                Dim blnMonitor As Boolean = False
+                ' F4 (モニター) sets the monitor flag and F9 (伝票印刷) leaves it off. The flag goes to
                 ' both SQL builders and to fncPrint.
                 If e = 4 Then
-                    blnChkSkip = True
+                    blnMonitor = True
                 End If
 
-                If 4 < intTAxKB Then
-                    intTAxKB = intTAxKB + 6     '帳票振り分け
+                If 4 < intKUBN Then
+                    intKUBN = intKUBN + 6     '帳票振り分け
                 End If
 
                 Dim strSQL As String
                 If genmMode = 処理Mode.新規 Then
-                    strSQL = fncMakePrintSQL(fncCheck_CInt(txtTenpo.Text), blnChkSkip)
+                    strSQL = fncMakePrintSQL(fncCheck_CInt(txtTenpo.Text), blnMonitor)
                 Else
                     ' In change and delete modes a slip must be loaded into the grid before
                     ' printing.
@@ -135,13 +135,13 @@ Partial Public Class frmH0302MT
                         MessageBox.Show(strM, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     Else
-                        strSQL = fncMakeNowSQL(blnChkSkip)
+                        strSQL = fncMakeNowSQL(blnMonitor)
                     End If
                 End If
 
                 Me.Cursor = Cursors.WaitCursor
 
-                Dim blnPrint As Boolean = fncPrint(CntFP, strSQL, intTAxKB, blnChkSkip)
+                Dim blnPrint As Boolean = fncPrint(CntFP, strSQL, intKUBN, blnMonitor)
 
                 ' The print flag is updated only after a successful print in new mode.
                 If blnPrint And genmMode = 処理Mode.新規 Then
@@ -305,10 +305,10 @@ Partial Public Class frmH0302MT
 
 
     Private Sub subSaveMyXML()
-        Dim C_PGDI As String = gstrAPL_PATH & C_FILE_MyXML  'XMLに保存するファイル
+        Dim strFileName As String = gstrAPL_PATH & C_FILE_MyXML  'XMLに保存するファイル
 
         '新規のMyXMLファイルを作る
-        Dim writingFile As New System.IO.StreamWriter(C_PGDI, False, Encoding.Default)
+        Dim writingFile As New System.IO.StreamWriter(strFileName, False, Encoding.Default)
 
         Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(frmH0302MT.XmlData))
 
@@ -581,7 +581,7 @@ Partial Public Class frmH0302MT
         End If
 
         Dim blnOK As Boolean
-        Dim intIdouDenp As Boolean
+        Dim blnIdouDenp As Boolean
         Dim blnHacyu As Boolean
         Dim udtKey As clsSITZ.ClsSITZ.Data_Key
 
@@ -598,12 +598,12 @@ Partial Public Class frmH0302MT
         End With
 
         ' Indexes 1 (02 返品) and 5 (12 現金返品) are transfer kinds.
-        intIdouDenp = cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 5
+        blnIdouDenp = cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 5
 
         Dim intTenpo As Integer = fncCheck_CInt(txtTenpo.Text)
         ' Only new slips of a transfer kind whose store is in the 800s take this route. Within it
         ' intTenpo \ 100 is always 8, so the target is the last two digits: 812 gives 12.
-        If (intIdouDenp = True AndAlso intTenpo \ 100 = 8) And genmMode = 処理Mode.新規 Then
+        If (blnIdouDenp = True AndAlso intTenpo \ 100 = 8) And genmMode = 処理Mode.新規 Then
 
             blnHacyu = False
             intZaiko = 0

@@ -276,14 +276,12 @@ Partial Public Class frmH0302MT
     End Sub
 
     Private Sub cboTenpo_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTenpo.SelectionChangeCommitted
-        Dim lngDisplayName As Long
 
         ' SelectedIndex is used as a row index, so the combo items must be in the same order as
         ' the gdtbTENPO rows.
         txtTenpo.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex)("CD").ToString()
 
         lblTenpoNM.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex)("NM").ToString()
-        lngDisplayName = lblTenpoNM.Width
 
     End Sub
 #End Region

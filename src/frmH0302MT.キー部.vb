@@ -408,62 +408,62 @@ Partial Public Class frmH0302MT
 
 #Region " subInit_KeyControl "
     Private Sub subInit_KeyControl(ByVal bln初期化 As Boolean)
-        Dim bdyIdx As Integer
+        Dim intI As Integer
 
         '各処理初期化
-        For bdyIdx = 2 To 13
-            If 0 < gudt項目Data0302(bdyIdx).intInit Or bln初期化 Then
+        For intI = 2 To 13
+            If 0 < gudt項目Data0302(intI).intInit Or bln初期化 Then
                 ' mblnChk_Cancel is held True while defaults are written, so the Validated
                 ' handlers skip their lock-date warnings for these programmatic changes.
                 mblnChk_Cancel = True
-                Select Case bdyIdx
+                Select Case intI
                     Case 2
-                        cboKUBUN.SelectedIndex = CInt(gudt項目Data0302(bdyIdx).strNewSet)
+                        cboKUBUN.SelectedIndex = CInt(gudt項目Data0302(intI).strNewSet)
                     Case 3
                         ' The default applies only when the checkbox is visible, so a hidden
                         ' option is never left checked.
-                        chkItaku.Checked = (CBool(gudt項目Data0302(bdyIdx).strNewSet) And chkItaku.Visible)
+                        chkItaku.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkItaku.Visible)
                     Case 4
-                        chkTOKUBAI.Checked = (CBool(gudt項目Data0302(bdyIdx).strNewSet) And chkTOKUBAI.Visible)
+                        chkTOKUBAI.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkTOKUBAI.Visible)
                     Case 5
-                        chkPrint.Checked = (CBool(gudt項目Data0302(bdyIdx).strNewSet) And chkPrint.Visible)
+                        chkPrint.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkPrint.Visible)
                     Case 6
                         ' Any value other than 99999 uses the processing store; 99999 falls back
                         ' to gintIni店舗.
                         If gintIni処理店舗 <> 99999 Then
-                            mctrlKey(bdyIdx).Text = gintIni処理店舗.ToString
+                            mctrlKey(intI).Text = gintIni処理店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni処理店舗)
                         Else
-                            mctrlKey(bdyIdx).Text = gintIni店舗.ToString
+                            mctrlKey(intI).Text = gintIni店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni店舗)
                         End If
 
                     Case 7
-                        mctrlKey(bdyIdx).Text = gudt項目Data0302(bdyIdx).strNewSet
+                        mctrlKey(intI).Text = gudt項目Data0302(intI).strNewSet
                         lblSiireNM.Text = ""
                         lblSOUGAKU.Text = ""
                     Case 8
-                        mctrlKey(bdyIdx).Text = glngIni担当者.ToString
+                        mctrlKey(intI).Text = glngIni担当者.ToString
                         lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, glngIni担当者)
                     Case 10
-                        mctrlKey(bdyIdx).Text = gudt項目Data0302(bdyIdx).strNewSet
+                        mctrlKey(intI).Text = gudt項目Data0302(intI).strNewSet
 
                         ' A hidden Tyouai field is forced to "0", which the header check and the
                         ' Tyouai handler accept as no entry.
-                        If mctrlKey(bdyIdx).Visible = False Then mctrlKey(bdyIdx).Text = "0"
+                        If mctrlKey(intI).Visible = False Then mctrlKey(intI).Text = "0"
 
                         lblTyouaiNM.Text = ""
 
                     Case 11, 12
                         ' A zero default leaves the date blank; any other value fills in today's
                         ' date as yyyy/MM/dd.
-                        If 0 = fncCheck_CInt(gudt項目Data0302(bdyIdx).strNewSet) Then
-                            mctrlKey(bdyIdx).Text = ""
+                        If 0 = fncCheck_CInt(gudt項目Data0302(intI).strNewSet) Then
+                            mctrlKey(intI).Text = ""
                         Else
-                            mctrlKey(bdyIdx).Text = Format(Today, "yyyy/MM/dd")
+                            mctrlKey(intI).Text = Format(Today, "yyyy/MM/dd")
                         End If
                     Case Else
-                        mctrlKey(bdyIdx).Text = gudt項目Data0302(bdyIdx).strNewSet
+                        mctrlKey(intI).Text = gudt項目Data0302(intI).strNewSet
                 End Select
             End If
         Next
@@ -473,13 +473,13 @@ Partial Public Class frmH0302MT
 
 #Region " subSetFocus_KeyControl "
     Private Sub subSetFocus_KeyControl()
-        Dim bdyIdx As Integer
+        Dim intI As Integer
         mblnChk_Cancel = True
-        For bdyIdx = 2 To 13
+        For intI = 2 To 13
             ' The first key control flagged with intFocus gets focus; with none flagged, control 2
             ' does.
-            If 0 < gudt項目Data0302(bdyIdx).intFocus Then
-                mctrlKey(bdyIdx).Focus()
+            If 0 < gudt項目Data0302(intI).intFocus Then
+                mctrlKey(intI).Focus()
                 mblnChk_Cancel = False
                 Exit Sub
 
@@ -612,7 +612,7 @@ Partial Public Class frmH0302MT
                 ' When gint返品DDATE = 1, a new slip of type 1 or 5 gets a fixed far-future slip
                 ' date.
                 If cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 5 Then
-                    txtDDATE.Text = "2099/12/31"
+                    txtDDate.Text = "2099/12/31"
                 End If
             End If
 
@@ -636,7 +636,7 @@ Partial Public Class frmH0302MT
             cboKUBUN.ForeColor = Color.Black
             cboKUBUN.BackColor = Color.White
             ' Going back to a normal type clears the fixed slip date that a return was given.
-            If txtDDATE.Text = "2099/12/31" Then txtDDATE.Text = ""
+            If txtDDate.Text = "2099/12/31" Then txtDDate.Text = ""
             ' F4 and F9 are re-enabled only if F9 had been turned off.
             If mblnFkeyUse(9) = False Then
                 '各汎用Fkey設定

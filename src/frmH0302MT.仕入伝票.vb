@@ -155,7 +155,7 @@ Partial Public Class frmH0302MT
         '右クリックヘッダーの一括更新で変更された商品・部門の
         With mrsMeisai
 
-            Dim fncJan_get As Boolean, intRow As Integer, Intidx As Integer
+            Dim blnGet As Boolean, intRow As Integer, Intidx As Integer
             Dim intTENPO = modMyTool.fncCheck_CInt(txtTenpo.Text)
             ReDim gobjSYOHN.mudtSYOHN(0)
             ReDim gobjBumon.mudtBUMON(0)
@@ -169,22 +169,22 @@ Partial Public Class frmH0302MT
                             gobjSYOHN.mudtSYOHN(0).mintKAISYA = gintIni会社
                             gobjSYOHN.mudtSYOHN(0).mintTENPO = intTENPO
                             gobjSYOHN.mudtSYOHN(0).mlngCD = .lngJAN
-                            fncJan_get = gobjSYOHN.fnc商品_get()
-                            If fncJan_get = True Then
+                            blnGet = gobjSYOHN.fnc商品_get()
+                            If blnGet = True Then
                                 If gobjSYOHN.mudtSYOHN(0).mintDELDATE <> 0 Then '削除商品は不可
-                                    fncJan_get = False
+                                    blnGet = False
                                 End If
                             End If
                         Else
                             ' With no JAN on the row, only the department code is checked.
-                            fncJan_get = True
+                            blnGet = True
                         End If
 
-                        If fncJan_get = True Then
+                        If blnGet = True Then
                             gobjBumon.mudtBUMON(0).mintKAISYA = gintIni会社
                             gobjBumon.mudtBUMON(0).mintCD = .intBUMON
-                            fncJan_get = gobjBumon.fnc部門_get()
-                            If fncJan_get = True Then
+                            blnGet = gobjBumon.fnc部門_get()
+                            If blnGet = True Then
                                 .intERR = 0
                                 ' The grid row is one less than the gudtMeisai index.
                                 Intidx = intRow - 1
@@ -206,7 +206,7 @@ Partial Public Class frmH0302MT
     ''' </summary>
     Private Function Check_JanBumon() As Integer
         ' JANも部門も有り得ない場合 0:OK, 
-        Dim fncJan_get As Boolean, intRow As Integer
+        Dim blnGet As Boolean, intRow As Integer
         Dim intTENPO = modMyTool.fncCheck_CInt(txtTenpo.Text) '15.01.30
         ' Slot 0 of each lookup object is reused as the key for every row.
         ReDim gobjSYOHN.mudtSYOHN(0)
@@ -218,23 +218,23 @@ Partial Public Class frmH0302MT
                     gobjSYOHN.mudtSYOHN(0).mintKAISYA = gintIni会社
                     gobjSYOHN.mudtSYOHN(0).mintTENPO = intTENPO  '15.01.30
                     gobjSYOHN.mudtSYOHN(0).mlngCD = gudtMeisai(intRow).lngJAN
-                    fncJan_get = gobjSYOHN.fnc商品_get()
-                    If fncJan_get = True Then
+                    blnGet = gobjSYOHN.fnc商品_get()
+                    If blnGet = True Then
                         If gobjSYOHN.mudtSYOHN(0).mintDELDATE <> 0 Then '削除商品は不可
-                            fncJan_get = False
+                            blnGet = False
                         End If
                     End If
                 Else
-                    fncJan_get = True
+                    blnGet = True
                 End If
 
-                If fncJan_get = True Then
+                If blnGet = True Then
                     gobjBumon.mudtBUMON(0).mintKAISYA = gintIni会社
                     gobjBumon.mudtBUMON(0).mintCD = gudtMeisai(intRow).intBUMON
-                    fncJan_get = gobjBumon.fnc部門_get()
+                    blnGet = gobjBumon.fnc部門_get()
                 End If
 
-                If fncJan_get = False Then
+                If blnGet = False Then
                     Return intRow
                 End If
             End If

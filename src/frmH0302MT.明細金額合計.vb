@@ -396,7 +396,7 @@ Partial Public Class frmH0302MT
         Dim intRow_WK As Integer
         Dim decSyouhizei_WK As Decimal
         Dim decSyouhizei_TTL As Decimal
-        Dim udtHeader As New List(Of TaxPrice)
+        Dim lstTax As New List(Of TaxPrice)
         Dim i As Integer
 
         decKOSU = 0 : decDKEI = 0 : decDKEIS = 0 : decDKEIN = 0
@@ -430,7 +430,7 @@ Partial Public Class frmH0302MT
                             gudtGoukei.decSZEI_TAISYO_D = gudtGoukei.decSZEI_TAISYO_D + .decDKEI
                             gudtGoukei.decSZEI_TAISYO_U = gudtGoukei.decSZEI_TAISYO_U + .decUKEI
                             ' 消費税 計算
-                            SetTaxPrice(udtHeader, .decTAXRATE_D, .decDKEI)
+                            SetTaxPrice(lstTax, .decTAXRATE_D, .decDKEI)
 
                         Case 1  '内税
                             gudtGoukei.decUZEI_TAISYO_D = gudtGoukei.decUZEI_TAISYO_D + .decDKEI
@@ -458,8 +458,8 @@ Partial Public Class frmH0302MT
         ' of 10000 at 10% gives 11000 - 10000 = 1000. Only the first two rates get labels, but
         ' every rate is added to the total.
         If gintTAXKUBN = 1 Then
-            For i = 0 To udtHeader.Count - 1
-                Dim item = udtHeader(i)
+            For i = 0 To lstTax.Count - 1
+                Dim item = lstTax(i)
                 decSyouhizei_WK = gobj共通TAX.GetPriceWithTax(item.decSumPrice, item.decTaxRate, 0, gintTAXCOMP)
                 decSyouhizei_TTL = decSyouhizei_TTL + (decSyouhizei_WK - item.decSumPrice)
                 '画面表示

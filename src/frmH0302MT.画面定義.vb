@@ -488,7 +488,7 @@ Partial Public Class frmH0302MT
         '画面項目定義のディシリアライズ処理
         '----------------------------------------------------------------------------------
         Dim strFileName As String
-        Dim writer As System.IO.StreamReader
+        Dim reader As System.IO.StreamReader
         Dim serializer As System.Xml.Serialization.XmlSerializer
 
         strFileName = gstrAPL_PATH & C_FILE_MyXML
@@ -496,15 +496,15 @@ Partial Public Class frmH0302MT
         serializer = New System.Xml.Serialization.XmlSerializer(GetType(XmlData))
         '読み込み
         Try
-            writer = New System.IO.StreamReader(strFileName, System.Text.Encoding.Default)
-            mXml画面定義 = CType(serializer.Deserialize(writer), XmlData)
-            writer.Close()
+            reader = New System.IO.StreamReader(strFileName, System.Text.Encoding.Default)
+            mXml画面定義 = CType(serializer.Deserialize(reader), XmlData)
+            reader.Close()
 
             Call subXml_to_項目Data()
             Call sub画面項目セット処理()
 
         Catch ex As Exception
-            If writer IsNot Nothing Then writer.Close()
+            If reader IsNot Nothing Then reader.Close()
 
             Dim strMSG As String
             strMSG = "運用設定情報の取得エラー" & vbCrLf _

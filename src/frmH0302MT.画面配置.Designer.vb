@@ -48,7 +48,7 @@ Partial Class frmH0302MT
         Me.lblTotal = New System.Windows.Forms.Label()
         Me.lblTAX = New System.Windows.Forms.Label()
         Me.lblUNSOU = New System.Windows.Forms.Label()
-        Me.ibiNEBIK = New System.Windows.Forms.Label()
+        Me.lblNEBIK = New System.Windows.Forms.Label()
         Me.pnlTAIL = New System.Windows.Forms.Panel()
         Me.lbl消費税２ = New System.Windows.Forms.Label()
         Me.lbl消費税１ = New System.Windows.Forms.Label()
@@ -772,18 +772,18 @@ Partial Class frmH0302MT
         Me.lblUNSOU.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.lblUNSOU.Visible = False
         '
-        'ibiNEBIK
+        'lblNEBIK
         '
-        Me.ibiNEBIK.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.ibiNEBIK.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.ibiNEBIK.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.ibiNEBIK.Location = New System.Drawing.Point(280, 52)
-        Me.ibiNEBIK.Name = "ibiNEBIK"
-        Me.ibiNEBIK.Size = New System.Drawing.Size(56, 22)
-        Me.ibiNEBIK.TabIndex = 8
-        Me.ibiNEBIK.Text = "値引"
-        Me.ibiNEBIK.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.ibiNEBIK.Visible = False
+        Me.lblNEBIK.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblNEBIK.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblNEBIK.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblNEBIK.Location = New System.Drawing.Point(280, 52)
+        Me.lblNEBIK.Name = "lblNEBIK"
+        Me.lblNEBIK.Size = New System.Drawing.Size(56, 22)
+        Me.lblNEBIK.TabIndex = 8
+        Me.lblNEBIK.Text = "値引"
+        Me.lblNEBIK.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lblNEBIK.Visible = False
         '
         'pnlTAIL
         '
@@ -800,7 +800,7 @@ Partial Class frmH0302MT
         Me.pnlTAIL.Controls.Add(Me.lblTUkei)
         Me.pnlTAIL.Controls.Add(Me.lblTDkei)
         Me.pnlTAIL.Controls.Add(Me.lblTkosu)
-        Me.pnlTAIL.Controls.Add(Me.ibiNEBIK)
+        Me.pnlTAIL.Controls.Add(Me.lblNEBIK)
         Me.pnlTAIL.Controls.Add(Me.lblTAX)
         Me.pnlTAIL.Controls.Add(Me.txtNEBIK)
         Me.pnlTAIL.Controls.Add(Me.lblUNSOU)

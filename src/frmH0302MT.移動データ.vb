@@ -233,7 +233,7 @@ Partial Public Class frmH0302MT
                                         ByRef lstBara As List(Of clsIDOT.ClsIDOT.Data_M) _
                                         ) As Integer
         Dim udtD = New clsIDOT.ClsIDOT.Data_M
-        Dim fncGetBUMON As Integer
+        Dim intCount As Integer
 
         Dim i As Integer
         Dim p As Integer
@@ -250,14 +250,14 @@ Partial Public Class frmH0302MT
                 .mintTenpo = 0
             End If
         End With
-        fncGetBUMON = gobjSETMF.fncGetAll()
+        intCount = gobjSETMF.fncGetAll()
         ' Zero components returns 0, and the caller adds nothing without reporting an error. A
         ' negative count goes straight back to the caller as a failure.
-        If fncGetBUMON <= 0 Then
-            Return fncGetBUMON
+        If intCount <= 0 Then
+            Return intCount
         End If
 
-        For i = 1 To fncGetBUMON
+        For i = 1 To intCount
             intJAN_Out_Flag = 0
             intJAN_In_Flag = 0
             If udtM.intERR <> 99999999 Then
@@ -336,7 +336,7 @@ Partial Public Class frmH0302MT
             End If
         Next
 
-        Return fncGetBUMON
+        Return intCount
 
     End Function
 
