@@ -24,8 +24,6 @@ Partial Public Class frmH0302MT
     ''' </summary>
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
 
-        Dim lngPluCD As Long = 0
-
         Select Case e
 
             Case 1
@@ -161,7 +159,7 @@ Partial Public Class frmH0302MT
                 mblnFlagMT1210 = True
                 CntFP.cntsubFP_Focus(10)
 
-                Dim frm1210 As FrmH1210MT = New FrmH1210MT(CType(gobjCommDB, clsCommDB.mclsCommDB), gstrPGMID)
+                Dim frm1210 As FrmH1210MT = New FrmH1210MT(gobjCommDB, gstrPGMID)
 
                 frm1210.gintInTenpo = fncCheck_CInt(txtTenpo.Text)
                 frm1210.glngInJan = mlngLostJan
@@ -288,7 +286,7 @@ Partial Public Class frmH0302MT
                 Dim frmA As New Frm商品仕入履歴.mFrm商品仕入履歴
 
                 With frmA
-                    .CommDB = CType(gobjCommDB, clsCommDB.mclsCommDB)
+                    .CommDB = gobjCommDB
                     .intTenpo = fncCheck_CInt(txtTenpo.Text)
                     .lngJAN = mlngLostJan
                     .intSyohnTenpoLock = gintSyohnTenpoLock

@@ -25,7 +25,7 @@ Partial Public Class frmH0302MT
                                             txtSiire.GotFocus, chkTOKUBAI.GotFocus,
                                             chkItaku.GotFocus, chkPrint.GotFocus, cboKUBUN.GotFocus
 
-        Dim bytIndex As Integer
+        Dim intIndex As Integer
 
         ' The flag suppresses the guide message for a single focus and is cleared so the next
         ' focus shows it again.
@@ -35,9 +35,9 @@ Partial Public Class frmH0302MT
         End If
 
         ' The control's Tag holds its index into gudt項目Data0302; a non-numeric Tag throws here.
-        bytIndex = CInt(CType(sender, Control).Tag)
+        intIndex = CInt(CType(sender, Control).Tag)
 
-        CntFP.mcntFPstrMsg = gudt項目Data0302(bytIndex).strMemo1
+        CntFP.mcntFPstrMsg = gudt項目Data0302(intIndex).strMemo1
         CntFP.cntsubFP_Disp(5)
 
         ' Checkboxes turn orange on focus; the color is not reset in this handler.
@@ -302,8 +302,6 @@ Partial Public Class frmH0302MT
 #Region " fncGetSiireInfo "
     Private Function fncGetSiireInfo(ByVal intSiire As Integer) As Boolean
         Dim blnFind As Boolean = False
-        Dim strFields As String = ""
-        Dim strValues As String = ""
 
         ReDim gobjSiire.mudtSIIRE(0)
         gobjSiire.mudtSIIRE(0).mintKAISYA = gintIni会社

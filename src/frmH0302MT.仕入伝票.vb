@@ -72,7 +72,7 @@ Partial Public Class frmH0302MT
             ' gudtMeisai is 1-based while grid rows are 0-based, and the grid's last row is
             ' skipped.
             For intRow = 0 To mrsMeisai.RowCount - 2
-                Dim intRow_Work As Integer = CInt(intRow + 1)
+                Dim intRow_Work As Integer = intRow + 1
                 '原価,定価変更時のみ
                 If gint原価変更 = 1 AndAlso genmMode <> 処理Mode.削除 AndAlso Me.chk原価変更.Checked = True AndAlso modH0302NZ.gudtMeisai(intRow_Work).intchkDelete = 0 Then
                     Dim udtDkin As clsDKIN_UPDATE.MclsDkin_UpDate.Syohn
@@ -434,7 +434,7 @@ Partial Public Class frmH0302MT
             ' slip with no detail rows would show defaults here.
             .chkTOKUBAI.Checked = IIf(gudtMeisai(1).intTOKUBAI = 0, False, True) '16.12.20
             .chkPrint.Checked = IIf(gobjSITZ.mudtT.intDENPR = 0, False, True)
-            .txtBiko.Text = CType(gobjSITZ.mudtT.strMEMO, String)
+            .txtBiko.Text = gobjSITZ.mudtT.strMEMO
 
             .txtSDate.Text = Format(gobjSITZ.mudtKey.intS_DATE, "0000/00/00")
             .txtDDate.Text = Format(gobjSITZ.mudtKey.intDDATE, "0000/00/00")

@@ -365,7 +365,6 @@ Partial Public Class frmH0302MT
 		'   伝票選択画面を呼び出し
 		'*****************************
 
-		Dim blnCanel As Boolean = False
 		Dim intTENPOin As Integer
 		Dim intTENPO As Integer
 		intTENPO = fncCheck_CInt(txtTenpo.Text)
@@ -481,7 +480,6 @@ Partial Public Class frmH0302MT
 	Private Sub sub表示_1移動伝票()
 		Dim intKUBN, intTENPO As Integer
 		Dim msg As String = ""
-		Dim intRow As Integer
 		intKUBN = cboKUBUN.SelectedIndex + 1
 		intTENPO = fncCheck_CInt(txtTenpo.Text)
 		If intKUBN > 4 Then intKUBN = intKUBN + 6

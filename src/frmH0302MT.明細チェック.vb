@@ -624,15 +624,15 @@ Partial Public Class frmH0302MT
         gudtMeisai(intR).decKOSU = decKOSU
 
         '原価明細計
-        gudtMeisai(intR).decDKEI = fncRound(CDec(gudtMeisai(intR).decDKIN * gudtMeisai(intR).decKOSU), 0, gintRound原価)
-        gudtMeisai(intR).decDKEIS = fncRound(CDec(gudtMeisai(intR).decDKINS * gudtMeisai(intR).decKOSU), 0, gintRound原価)
+        gudtMeisai(intR).decDKEI = fncRound(gudtMeisai(intR).decDKIN * gudtMeisai(intR).decKOSU, 0, gintRound原価)
+        gudtMeisai(intR).decDKEIS = fncRound(gudtMeisai(intR).decDKINS * gudtMeisai(intR).decKOSU, 0, gintRound原価)
         '売価明細計
-        gudtMeisai(intR).decUKEI = fncRound(CDec(gudtMeisai(intR).decUKIN * gudtMeisai(intR).decKOSU), 0, gintRound売価)
-        gudtMeisai(intR).decUKEIS = fncRound(CDec(gudtMeisai(intR).decUKINS * gudtMeisai(intR).decKOSU), 0, gintRound売価)
+        gudtMeisai(intR).decUKEI = fncRound(gudtMeisai(intR).decUKIN * gudtMeisai(intR).decKOSU, 0, gintRound売価)
+        gudtMeisai(intR).decUKEIS = fncRound(gudtMeisai(intR).decUKINS * gudtMeisai(intR).decKOSU, 0, gintRound売価)
 
         '現価明細計
-        gudtMeisai(intR).decDKEIN = fncRound(CDec(gudtMeisai(intR).decDKINN * gudtMeisai(intR).decKOSU), 0, gintRound原価)
-        gudtMeisai(intR).decUKEIN = fncRound(CDec(gudtMeisai(intR).decUKINN * gudtMeisai(intR).decKOSU), 0, gintRound売価)
+        gudtMeisai(intR).decDKEIN = fncRound(gudtMeisai(intR).decDKINN * gudtMeisai(intR).decKOSU, 0, gintRound原価)
+        gudtMeisai(intR).decUKEIN = fncRound(gudtMeisai(intR).decUKINN * gudtMeisai(intR).decKOSU, 0, gintRound売価)
 
     End Sub
 End Class

@@ -225,11 +225,10 @@ Partial Public Class frmH0302MT
     Private Sub subDisp_MrsGrid(ByVal udtkey As clsSITZ.ClsSITZ.Data_Key, _
                                              ByVal intReadMax As Integer)
 
-        Dim intRow, intGrid, intMRow As Integer
+        Dim intRow, intMRow As Integer
         Dim blnProduct As Boolean
         Dim lngHDATE As Integer
 
-        Dim wstrkey As String = ""
         lngHDATE = fncCheck_CInt(txtDDate.Text)
 
         ' A single element is used as scratch space for each row's product lookup.
@@ -485,7 +484,7 @@ Partial Public Class frmH0302MT
 
                 ' The tax box is rewritten only when the computed tax differs from the last run,
                 ' so a tax typed in by hand stays until line changes move the total. The value
-                ' read back at 490 therefore carries any manual edit into the totals.
+                ' read back below therefore carries any manual edit into the totals.
                 If mdecOldTax <> decSyouhizei_TTL Then
                     .txtTAX.Text = Format(decSyouhizei_TTL, "##,###,###,##0")   '消費税額
                 End If
@@ -506,10 +505,10 @@ Partial Public Class frmH0302MT
         gudtGoukei.decTUKEIN = decUKEIN     'Key_計　満期金額（売価）
         ' Read like the tax below, so a blank or a non-number counts as 0. Blanks are replaced with
         ' "0" on screen later, in subTotal_ALL.
-        gudtGoukei.decNEBIKI = CDec(fncCheck_CLng(txtNEBIK.Text))      '値引き
-        gudtGoukei.decSORYO = CDec(fncCheck_CLng(txtUnsou.Text))       '送料
+        gudtGoukei.decNEBIKI = fncCheck_CLng(txtNEBIK.Text)      '値引き
+        gudtGoukei.decSORYO = fncCheck_CLng(txtUnsou.Text)       '送料
 
-        gudtGoukei.decTAXKIN = CDec(fncCheck_CLng(txtTAX.Text))   '消費税
+        gudtGoukei.decTAXKIN = fncCheck_CLng(txtTAX.Text)   '消費税
 
         ' The K totals copy the cost (D) totals.
         gudtGoukei.decTKKEI = gudtGoukei.decTDKEI

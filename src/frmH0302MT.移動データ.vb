@@ -101,8 +101,8 @@ Partial Public Class frmH0302MT
     ''' <param name="intHacyuDenp">発注伝票番号</param>
     ''' <returns>エラーメッセージ（正常時は空文字）</returns>
     ''' <remarks>セットキーをIDOTZのキーにコピーする</remarks>
-    Private Function Make移動Data(ByVal intInTenpo As Integer， _
-                                  ByVal enmMode As 処理Mode， _
+    Private Function Make移動Data(ByVal intInTenpo As Integer, _
+                                  ByVal enmMode As 処理Mode, _
                                   ByVal intHacyuDenp As Integer) As String
         Dim lstBara As New List(Of clsIDOT.ClsIDOT.Data_M)
         Dim intLine As Integer
@@ -184,7 +184,7 @@ Partial Public Class frmH0302MT
                     gobjSYOHN.mudtSYOHN(0).mlngCD = gobjIDOTZ.mudtM(intLine).lngJAN
                     If (gobjSYOHN.fnc商品_get AndAlso gobjSYOHN.mudtSYOHN(0).mintDELDATE = 0) Then
                         gobjIDOTZ.mudtM(intLine).intSIIRE = gobjSYOHN.mudtSYOHN(0).mintSIIRE
-                    ElseIf fncCheckSameJAN(.lngJAN，intLine - 1) = False Then
+                    ElseIf fncCheckSameJAN(.lngJAN, intLine - 1) = False Then
                         gobjIDOTZ.mudtM(intLine).intJAN_In_Flag = 2
                     End If
                 End If
@@ -206,7 +206,7 @@ Partial Public Class frmH0302MT
 
         '----- バラ品の追加 -----
         ReDim gobjIDOTZ.mudtMB(lstBara.Count)
-        lstBara.CopyTo(gobjIDOTZ.mudtMB， 1)
+        lstBara.CopyTo(gobjIDOTZ.mudtMB, 1)
 
         With gobjIDOTZ
             .mintTNMTNO = gintIni端末                       '端末№
@@ -229,14 +229,13 @@ Partial Public Class frmH0302MT
     ''' <param name="udtM">梱包ベース行</param>
     ''' <param name="lstBara">追加するバラ品</param>
     ''' <returns>エラー時-1 バラ品の総数</returns>
-    Private Function fncAdd移動バラ(ByVal udtM As clsIDOT.ClsIDOT.Data_M， _
+    Private Function fncAdd移動バラ(ByVal udtM As clsIDOT.ClsIDOT.Data_M, _
                                         ByRef lstBara As List(Of clsIDOT.ClsIDOT.Data_M) _
                                         ) As Integer
         Dim udtD = New clsIDOT.ClsIDOT.Data_M
         Dim intCount As Integer
 
         Dim i As Integer
-        Dim p As Integer
         Dim flgGet As Boolean
         Dim intJAN_Out_Flag As Integer '2015/02/05 SETMF 
         Dim intJAN_In_Flag As Integer '2015/02/05 SETMF
@@ -271,7 +270,7 @@ Partial Public Class frmH0302MT
                 ' same JAN is already in lstBara from this or an earlier set line.
                 If gobjSYOHN.fnc商品_get AndAlso gobjSYOHN.mudtSYOHN(0).mintDELDATE = 0 Then
                 Else
-                    If fncCheckSameJAN_Bara(gobjSYOHN.mudtSYOHN(0).mlngCD， lstBara) = False Then
+                    If fncCheckSameJAN_Bara(gobjSYOHN.mudtSYOHN(0).mlngCD, lstBara) = False Then
                         intJAN_In_Flag = 2
                     End If
                 End If
@@ -346,7 +345,7 @@ Partial Public Class frmH0302MT
     ''' <param name="lngJAN">商品JANコード</param>
     ''' <param name="intIn_MRow">検索するまでのﾃﾞｰﾀ数</param>
     ''' <returns>JANコードが同じデータがあるかどうか</returns>
-    Private Function fncCheckSameJAN(ByVal lngJAN As Long， _
+    Private Function fncCheckSameJAN(ByVal lngJAN As Long, _
                                      ByVal intIn_MRow As Integer _
                                      ) As Boolean
 
@@ -377,7 +376,7 @@ Partial Public Class frmH0302MT
     ''' <param name="lngJAN">商品JANコード</param>
     ''' <param name="lstBara">検索するバラ品</param>
     ''' <returns>JANコードが同じデータがあるかどうか</returns>
-    Private Function fncCheckSameJAN_Bara(ByVal lngJAN As Long， _
+    Private Function fncCheckSameJAN_Bara(ByVal lngJAN As Long, _
                                           ByVal lstBara As List(Of clsIDOT.ClsIDOT.Data_M) _
                                           ) As Boolean
         ' The deleted flag is not considered here, and the whole list is searched, across all set
@@ -426,9 +425,9 @@ Partial Public Class frmH0302MT
         strSQL = strSQL & "  ,NVL(A.TAXNO_D   ,0 ) AS TAXNO_D  "
         strSQL = strSQL & "  ,NVL(A.TAXRATE_D ,0 ) AS TAXRATE_D "
         strSQL = strSQL & "  ,NVL(A.TAXKUBN ,0 ) AS TAXKUBN "
-        ' The tax entry is converted to Long before it is put into the text, so every row carries
+        ' The tax entry is read as a number before it is put into the text, so every row carries
         ' it as the same numeric constant.
-        strSQL = strSQL & "  , " & CType(fncCheck_CLng(txtTAX.Text)， Long).ToString & " As TAXKIN "
+        strSQL = strSQL & "  , " & fncCheck_CLng(txtTAX.Text).ToString & " As TAXKIN "
         strSQL = strSQL & " FROM IDOTZ A "
         strSQL = strSQL & " WHERE "
         strSQL = strSQL & "      A.KAISYA = " & gintIni会社.ToString
@@ -446,7 +445,7 @@ Partial Public Class frmH0302MT
         End With
         strSQL = strSQL & " ORDER BY A.GYO "
 
-        gobjTenpo.pfcSQL_DataTable_EXEC(strSQL， dtbPrint)
+        gobjTenpo.pfcSQL_DataTable_EXEC(strSQL, dtbPrint)
 
         '文字列禁則処理 
         Dim Column As DataColumn
@@ -470,22 +469,22 @@ Partial Public Class frmH0302MT
             ReDim gobjSYOHN.mudtSYOHN(0)
             With gobjSYOHN.mudtSYOHN(0)
                 .mintKAISYA = gintIni会社
-                .mintTENPO = CType(Row("TENPO")， Integer)
-                .mlngCD = CType(Row("JAN")， Long)
+                .mintTENPO = CType(Row("TENPO"), Integer)
+                .mlngCD = CType(Row("JAN"), Long)
             End With
             ' Names and tax come from the masters only for a live product. Otherwise the name
             ' columns keep ' ' and the tax falls back to number 0, rate 10.
             If gobjSYOHN.fnc商品_get And gobjSYOHN.mudtSYOHN(0).mintDELDATE = 0 Then
                 Row("JAN_NM") = gobjSYOHN.mudtSYOHN(0).mstrNM
                 '名称マスタから取得
-                Row("TENPO_NM") = fncGetNM_MyTable(gdtbTENPO，  Row("TENPO"))
-                Row("SIIRE_NM") = fncGetNM_MyTable(gdtbSIIRE， Row("SIIRE"))
-                Row("BUMON_NM") = fncGetNM_MyTable(gdtbBUMON， Row("BUMON"))
-                Row("TANTO_NM") = fncGetNM_MyTable(gdtbTANTO， Row("TANTO"))
+                Row("TENPO_NM") = fncGetNM_MyTable(gdtbTENPO, Row("TENPO"))
+                Row("SIIRE_NM") = fncGetNM_MyTable(gdtbSIIRE, Row("SIIRE"))
+                Row("BUMON_NM") = fncGetNM_MyTable(gdtbBUMON, Row("BUMON"))
+                Row("TANTO_NM") = fncGetNM_MyTable(gdtbTANTO, Row("TANTO"))
 
                 Row("TAXNO_D") = gobjSYOHN.mudtSYOHN(0).EffectiveTaxNoD
                 ' The rate is taken for the slip's DDATE.
-                Row("TAXRATE_D") = GetTaxRate(TaxNo.No1， gobjSYOHN.mudtSYOHN(0)， CInt(Row("DDATE")))
+                Row("TAXRATE_D") = GetTaxRate(TaxNo.No1, gobjSYOHN.mudtSYOHN(0), CInt(Row("DDATE")))
             Else
                 Row("TAXNO_D") = 0
                 Row("TAXRATE_D") = 10

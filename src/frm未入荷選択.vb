@@ -11,7 +11,6 @@ Public Class frm未入荷選択
     Public mintTenpo As Integer
     Public mintSiire As Integer
     Public mMrs As GrapeCity.Win.MultiRow.GcMultiRow
-    Private mdgv As DataGridView.DataGridViewControlCollection
 
     Public Sub New()
         MyBase.New()
@@ -126,7 +125,6 @@ Public Class frm未入荷選択
     End Sub
     Private Function fncGet未入荷FromHACY(ByVal intTenpo As Integer, ByVal intSiire As Integer) As Integer
         Dim strSQL As String = ""
-        Dim strWhere As String = ""
         Dim intRtn As Integer = 0
         Dim intHSDATEF As Integer
         Dim intHSDATET As Integer
