@@ -366,7 +366,7 @@ Public Class frmH0301MT
         subClearT(gudtGoukei)
 
         ' 店舗は処理店舗が決まっていれば変えられない（frmH0302MT と同じ）
-        txtTenpo.Enabled = (gintIni処理店舗 = 99999)
+        txtTenpo.Enabled = (gintIni処理店舗 = C_本部店舗)
         txtSiire.Enabled = True
         txtSDate.Enabled = True
     End Sub
@@ -397,7 +397,7 @@ Public Class frmH0301MT
                     Case KeyCtrl.伝票印刷
                         chkPrint.Checked = (fncCheck_CInt(.strNewSet) <> 0) And chkPrint.Visible
                     Case KeyCtrl.店舗
-                        If gintIni処理店舗 <> 99999 Then
+                        If gintIni処理店舗 <> C_本部店舗 Then
                             txtTenpo.Text = gintIni処理店舗.ToString
                         Else
                             txtTenpo.Text = gintIni店舗.ToString

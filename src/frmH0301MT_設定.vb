@@ -5,14 +5,14 @@ Public Class frmH0301MT_設定
     '''       Formファンクションキーテーブル	 
     '''	</summary>
     ''-------------------------------------------------------------------------------
-    Dim Fkey(24) As Boolean
+    Dim Fkey(C_MAX_Fkey) As Boolean
     ''' <summary>
     ''' Arrays hold indices 0 to 14 so that index 14 exists.
     ''' </summary>
-    Dim mrbn(14) As RadioButton
-    Dim mcboUse(14) As ComboBox
-    Dim mcboInit(14) As ComboBox
-    Dim mtxtValue(14) As TextBox
+    Dim mrbn(C_MAX_項目0301) As RadioButton
+    Dim mcboUse(C_MAX_項目0301) As ComboBox
+    Dim mcboInit(C_MAX_項目0301) As ComboBox
+    Dim mtxtValue(C_MAX_項目0301) As TextBox
 
     Private Const F終了 As Integer = 1
     Private Const F中止 As Integer = 3
@@ -102,7 +102,7 @@ Public Class frmH0301MT_設定
         Me.mtxtValue(13) = txtValue11
         Me.mtxtValue(14) = txtValue12
         '最大項目数より後の行は使わない（0302 には発注伝票番号がない）
-        If mintMax項目 < 14 Then
+        If mintMax項目 < C_MAX_項目0301 Then
             Label19.Visible = False
             rbn12.Visible = False
             cboUse12.Visible = False
@@ -148,28 +148,28 @@ Public Class frmH0301MT_設定
 
         CntFP.mcntFPintF_FUNC(0) = True
         '　使用Function
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "終了"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPintF_FUNC(F終了) = True
+        CntFP.mcntFPstrL_NAME(F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(F終了) = "終了"
+        CntFP.mcntFPcolBColor(F終了) = Color.LightCoral
+        CntFP.mcntFPcolFColor(F終了) = Color.Black
 
-        CntFP.mcntFPintF_FUNC(3) = True
-        CntFP.mcntFPstrL_NAME(3) = "F3"
-        CntFP.mcntFPstrB_NAME(3) = "中止"
-        CntFP.mcntFPcolBColor(3) = Color.LightPink
-        CntFP.mcntFPcolFColor(3) = Color.Red
+        CntFP.mcntFPintF_FUNC(F中止) = True
+        CntFP.mcntFPstrL_NAME(F中止) = "F3"
+        CntFP.mcntFPstrB_NAME(F中止) = "中止"
+        CntFP.mcntFPcolBColor(F中止) = Color.LightPink
+        CntFP.mcntFPcolFColor(F中止) = Color.Red
 
-        CntFP.mcntFPintF_FUNC(12) = True
-        CntFP.mcntFPstrL_NAME(12) = "F12"
-        CntFP.mcntFPstrB_NAME(12) = "実行"
-        CntFP.mcntFPcolBColor(12) = Color.WhiteSmoke
-        CntFP.mcntFPcolFColor(12) = Color.DarkGreen
+        CntFP.mcntFPintF_FUNC(F実行) = True
+        CntFP.mcntFPstrL_NAME(F実行) = "F12"
+        CntFP.mcntFPstrB_NAME(F実行) = "実行"
+        CntFP.mcntFPcolBColor(F実行) = Color.WhiteSmoke
+        CntFP.mcntFPcolFColor(F実行) = Color.DarkGreen
 
         'キー設定を反映
         Dim w As Integer
         ' Copies the enabled state of all 24 function keys after setting F1, F3 and F12.
-        For w = 1 To 24
+        For w = 1 To C_MAX_Fkey
             Me.Fkey(w) = CntFP.mcntFPintF_FUNC(w)
         Next
 
@@ -217,14 +217,14 @@ Public Class frmH0301MT_設定
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
 
         Select Case e
-            Case 1
+            Case F終了
                 '終了
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
-            Case 3
+            Case F中止
                 ' Reloads from mudt項目Data, which discards unsaved edits on screen.
                 Call subLoad設定()
-            Case 12
+            Case F実行
                 If fnc設定実行() Then
                     ' Yes is returned only after the user confirms and the entries are written. F1
                     ' returns Cancel.
@@ -270,7 +270,7 @@ Public Class frmH0301MT_設定
             intValue = fncCheck_CInt(mudt項目Data(i).strNewSet.Trim)
 
             Select Case i
-                Case 2
+                Case KeyCtrl.区分
                     ' For entry 2, values above 1 are shown as 0.
                     If intValue > 1 Then
                         Me.mtxtValue(i).Text = "0"
@@ -278,7 +278,7 @@ Public Class frmH0301MT_設定
                         Me.mtxtValue(i).Text = intValue.ToString
                     End If
                 ' Any nonzero value is shown as 1, so these fields only hold 0 or 1.
-                Case 3, 4, 5
+                Case KeyCtrl.委託仕入, KeyCtrl.特売仕入, KeyCtrl.伝票印刷
                     If intValue = 0 Then
                         Me.mtxtValue(i).Text = "0"
                     Else
@@ -286,9 +286,9 @@ Public Class frmH0301MT_設定
                     End If
                 ' Entries 6 and 8 show the current store and staff values instead of the stored
                 ' default. Saving then writes these values into strNewSet.
-                Case 6
+                Case KeyCtrl.店舗
                     Me.mtxtValue(i).Text = gintIni処理店舗.ToString
-                Case 8
+                Case KeyCtrl.担当者
                     Me.mtxtValue(i).Text = glngIni担当者.ToString
                 Case Else
                     Me.mtxtValue(i).Text = mudt項目Data(i).strNewSet

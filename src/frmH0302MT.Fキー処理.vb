@@ -26,16 +26,16 @@ Partial Public Class frmH0302MT
 
         Select Case e
 
-            Case 1
+            Case F終了
                 Me.Close()
 
-            Case 3
+            Case F中止
                 sub画面初期化(False)
                 CntFP.mcntFPstrMsg = ""
                 CntFP.cntsubFP_Disp(5)
                 subSetFocus_KeyControl()
 
-            Case 5
+            Case Fフリー
                 Dim genmModeBack As 処理Mode
                 ' The mode is restored after the dialog closes, so this screen keeps its mode
                 ' whatever the dialog leaves in genmMode.
@@ -54,7 +54,7 @@ Partial Public Class frmH0302MT
 
                 chk原価変更.Checked = False
 
-            Case 6
+            Case F新規
                 Call subInit_KeyControl(True)
 
                 genmMode = 処理Mode.新規
@@ -64,13 +64,13 @@ Partial Public Class frmH0302MT
                 lbl原価DateStart.Text = txtSDate.Text
                 lbl原価DateEnd.Text = Today.ToString("yyyy/MM/dd")
 
-                mblnFkeyUse(11) = False
+                mblnFkeyUse(F検索) = False
 
                 subFkey_Function()
 
                 subSetFocus_KeyControl()
 
-            Case 7
+            Case F変更
                 Dim frmPass As FrmPassWard.frmPassW = Nothing
                 If 0 < gintIni伝票変更Pass Then
                     frmPass = New FrmPassWard.frmPassW
@@ -82,13 +82,13 @@ Partial Public Class frmH0302MT
                 If 0 = gintIni伝票変更Pass OrElse frmPass.DialogResult = Windows.Forms.DialogResult.Yes Then
                     genmMode = 処理Mode.変更
                     sub処理区分画面設定(genmMode)
-                    mblnFkeyUse(11) = True
+                    mblnFkeyUse(F検索) = True
 
                     subFkey_Function()
                     subSetFocus_KeyControl()
                 End If
 
-            Case 8
+            Case F削除
                 Dim frmPass As FrmPassWard.frmPassW = Nothing
                 If 0 < gintIni伝票削除Pass Then
                     frmPass = New FrmPassWard.frmPassW
@@ -98,7 +98,7 @@ Partial Public Class frmH0302MT
                 If 0 = gintIni伝票削除Pass OrElse frmPass.DialogResult = Windows.Forms.DialogResult.Yes Then
                     genmMode = 処理Mode.削除
                     sub処理区分画面設定(genmMode)
-                    mblnFkeyUse(11) = True
+                    mblnFkeyUse(F検索) = True
 
                     subFkey_Function()
                     subSetFocus_KeyControl()
@@ -106,14 +106,14 @@ Partial Public Class frmH0302MT
                     chk原価変更.Checked = False
                 End If
 
-            Case 4, 9
+            Case Fモニター, F印刷
                 ' The combo index is made 1-based. Values above 4 are shifted by 6 to pick the
                 ' report layout, so index 4 gives 5 and then 11.
                 Dim intKUBN As Integer = cboKUBUN.SelectedIndex + 1
                 Dim blnMonitor As Boolean = False
                 ' F4 (モニター) sets the monitor flag and F9 (伝票印刷) leaves it off. The flag goes to
                 ' both SQL builders and to fncPrint.
-                If e = 4 Then
+                If e = Fモニター Then
                     blnMonitor = True
                 End If
 
@@ -154,7 +154,7 @@ Partial Public Class frmH0302MT
                 CntFP.cntsubFP_Disp(5)
                 subSetFocus_KeyControl()
 
-            Case 10
+            Case F商品
                 ' The flag stays True only while the 1210 dialog is open.
                 mblnFlagMT1210 = True
                 CntFP.cntsubFP_Focus(10)
@@ -169,7 +169,7 @@ Partial Public Class frmH0302MT
                 mblnFlagMT1210 = False
                 Me.ActiveControl = mrsMeisai
 
-            Case 11
+            Case F検索
                 If genmMode = 処理Mode.変更 Or genmMode = 処理Mode.削除 Then
                     If fnc検索_FrmDENP_GET() = True Then
                         If gobjSITZ.FncSITZ_DATA_Get() = True Then
@@ -206,7 +206,7 @@ Partial Public Class frmH0302MT
                     End If
                 End If
 
-            Case 12
+            Case F実行
                 ' mblnDoubleAction is set True inside fnc実行処理 and cleared after it returns, so a
                 ' second F12 pressed while a save is running is ignored.
                 If mblnDoubleAction Then
@@ -231,14 +231,14 @@ Partial Public Class frmH0302MT
                 End If
                 mblnDoubleAction = False
 
-            Case 13
+            Case F担当
                 mblnChk_Cancel = False
                 fnc検索ByMasterGet(-14, Nothing)
                 CntFP.cntsubFP_Disp(1)
 
                 subSetFocus_KeyControl()
 
-            Case 15
+            Case F印刷ｸﾘｱ
                 Dim strMsg As String
                 Dim R As DialogResult
 
@@ -257,7 +257,7 @@ Partial Public Class frmH0302MT
                 End If
                 CntFP.cntsubFP_Disp(1)
 
-            Case 17
+            Case F設定
                 Dim frmSET As frmH0302MT_設定 = New frmH0302MT_設定
                 frmSET.ShowDialog()
 
@@ -279,7 +279,7 @@ Partial Public Class frmH0302MT
                 CntFP.cntsubFP_Disp(1)
                 subSetFocus_KeyControl()
 
-            Case 19
+            Case F履歴
                 CntFP.cntsubFP_Focus(7)
 
                 '仕入履歴表示
@@ -312,18 +312,18 @@ Partial Public Class frmH0302MT
 
         ' Items 2 to 13 of gudt項目Data0302 map one-to-one to these fields, each flattened to one
         ' line.
-        mXml画面定義.Xml区分 = fncMake1Line(gudt項目Data0302(2))
-        mXml画面定義.Xml委託仕入 = fncMake1Line(gudt項目Data0302(3))
-        mXml画面定義.Xml特売仕入 = fncMake1Line(gudt項目Data0302(4))
-        mXml画面定義.Xml伝票印刷 = fncMake1Line(gudt項目Data0302(5))
-        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data0302(6))
-        mXml画面定義.Xml仕入先 = fncMake1Line(gudt項目Data0302(7))
-        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data0302(8))
-        mXml画面定義.Xml備考 = fncMake1Line(gudt項目Data0302(9))
-        mXml画面定義.Xml帳合先 = fncMake1Line(gudt項目Data0302(10))
-        mXml画面定義.Xml処理日付 = fncMake1Line(gudt項目Data0302(11))
-        mXml画面定義.Xml伝票日付 = fncMake1Line(gudt項目Data0302(12))
-        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data0302(13))
+        mXml画面定義.Xml区分 = fncMake1Line(gudt項目Data0302(KeyCtrl.区分))
+        mXml画面定義.Xml委託仕入 = fncMake1Line(gudt項目Data0302(KeyCtrl.委託仕入))
+        mXml画面定義.Xml特売仕入 = fncMake1Line(gudt項目Data0302(KeyCtrl.特売仕入))
+        mXml画面定義.Xml伝票印刷 = fncMake1Line(gudt項目Data0302(KeyCtrl.伝票印刷))
+        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data0302(KeyCtrl.店舗))
+        mXml画面定義.Xml仕入先 = fncMake1Line(gudt項目Data0302(KeyCtrl.仕入先))
+        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data0302(KeyCtrl.担当者))
+        mXml画面定義.Xml備考 = fncMake1Line(gudt項目Data0302(KeyCtrl.備考))
+        mXml画面定義.Xml帳合先 = fncMake1Line(gudt項目Data0302(KeyCtrl.帳合先))
+        mXml画面定義.Xml処理日付 = fncMake1Line(gudt項目Data0302(KeyCtrl.処理日付))
+        mXml画面定義.Xml伝票日付 = fncMake1Line(gudt項目Data0302(KeyCtrl.伝票日付))
+        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data0302(KeyCtrl.伝票番号))
 
         serializer.Serialize(writingFile, mXml画面定義)
         writingFile.Close()
@@ -350,7 +350,7 @@ Partial Public Class frmH0302MT
                 lbl処理区分.Text = gstr変更処理
                 mrsMeisai.ReadOnly = False
                 '印刷チェック
-                chkPrint.Checked = CBool(gudt項目Data0302(5).strNewSet) And chkPrint.Visible
+                chkPrint.Checked = CBool(gudt項目Data0302(KeyCtrl.伝票印刷).strNewSet) And chkPrint.Visible
 
             Case 処理Mode.削除
                 Me.BackColor = gcolB削除
@@ -369,37 +369,37 @@ Partial Public Class frmH0302MT
 
         Select Case enmMode
             Case 処理Mode.新規
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
-                mblnFkeyUse(5) = False
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = False
-                mblnFkeyUse(11) = False
-                mblnFkeyUse(12) = True
-                mblnFkeyUse(13) = False
-                mblnFkeyUse(17) = False
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
+                mblnFkeyUse(Fフリー) = False
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = False
+                mblnFkeyUse(F検索) = False
+                mblnFkeyUse(F実行) = True
+                mblnFkeyUse(F担当) = False
+                mblnFkeyUse(F設定) = False
 
             Case 処理Mode.変更, 処理Mode.削除
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
                 ' In change and delete modes F4 is off for kinds 1 and 5.
                 If cboKUBUN.SelectedIndex = 1 Or cboKUBUN.SelectedIndex = 5 Then
-                    mblnFkeyUse(4) = False
+                    mblnFkeyUse(Fモニター) = False
                 Else
-                    mblnFkeyUse(4) = True
+                    mblnFkeyUse(Fモニター) = True
                 End If
 
-                mblnFkeyUse(5) = False
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = True
-                mblnFkeyUse(11) = False
-                mblnFkeyUse(12) = True
-                mblnFkeyUse(13) = False
-                mblnFkeyUse(17) = False
+                mblnFkeyUse(Fフリー) = False
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = True
+                mblnFkeyUse(F検索) = False
+                mblnFkeyUse(F実行) = True
+                mblnFkeyUse(F担当) = False
+                mblnFkeyUse(F設定) = False
 
         End Select
 
@@ -410,8 +410,8 @@ Partial Public Class frmH0302MT
                                     Or cboKUBUN.SelectedIndex = 3 _
                                     Or cboKUBUN.SelectedIndex = 5) Then
 
-            mblnFkeyUse(4) = False
-            mblnFkeyUse(9) = False
+            mblnFkeyUse(Fモニター) = False
+            mblnFkeyUse(F印刷) = False
         End If
 
         subFkey_Function()

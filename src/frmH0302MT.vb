@@ -10,10 +10,10 @@ Partial Public Class frmH0302MT
 #Region "◆  変数宣言  ◆"
 
     'Fキー使用有無格納配列
-    Private mblnFkeyUse(24) As Boolean
+    Private mblnFkeyUse(C_MAX_Fkey) As Boolean
 
     'Ｆキー制御フラグ
-    Private mctrlKey(13) As Control
+    Private mctrlKey(C_MAX_項目0302) As Control
     Private mlng総合計額 As Long = 0
 
     '二重処理抑止フラグ（TRUE=処理中）
@@ -291,7 +291,7 @@ Partial Public Class frmH0302MT
 
         ' A store of 99999 leaves the store selectable. Any other value fixes the store and locks
         ' both store controls.
-        If gintIni処理店舗 <> 99999 Then
+        If gintIni処理店舗 <> C_本部店舗 Then
             txtTenpo.Text = gintIni処理店舗.ToString()
             txtTenpo.Enabled = False
             Me.lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni処理店舗)
@@ -345,7 +345,7 @@ Partial Public Class frmH0302MT
     Private Sub subFkey_Function()
         Dim intI As Integer
         ' Index 0 of the 25-slot arrays is never used. Keys map to 1 to 24.
-        For intI = 1 To 24
+        For intI = 1 To C_MAX_Fkey
             If mblnFkeyUse(intI) = True Then
                 Me.CntFP.mcntFPintF_FUNC(intI) = True
             Else
@@ -429,7 +429,7 @@ Partial Public Class frmH0302MT
                 End If
                 ' The store controls are unlocked again only when the store was not fixed at
                 ' start-up.
-                If gintIni処理店舗 = 99999 Then
+                If gintIni処理店舗 = C_本部店舗 Then
                     If .txtTenpo.Enabled = False Then
                         .txtTenpo.Enabled = True
                     End If
@@ -454,24 +454,24 @@ Partial Public Class frmH0302MT
                 .lblTantoNM.BackColor = Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
             End With
 
-            mblnFkeyUse(1) = True
-            mblnFkeyUse(3) = True
-            mblnFkeyUse(6) = True
-            mblnFkeyUse(7) = True
-            mblnFkeyUse(8) = True
+            mblnFkeyUse(F終了) = True
+            mblnFkeyUse(F中止) = True
+            mblnFkeyUse(F新規) = True
+            mblnFkeyUse(F変更) = True
+            mblnFkeyUse(F削除) = True
 
 
             '区分 2,3,4       1,6 以外
             If Me.cboKUBUN.SelectedIndex = 1 Or Me.cboKUBUN.SelectedIndex = 5 Then
-                mblnFkeyUse(4) = False
+                mblnFkeyUse(Fモニター) = False
                 If genmMode = 処理Mode.新規 Then
-                    mblnFkeyUse(9) = False
+                    mblnFkeyUse(F印刷) = False
                 Else
-                    mblnFkeyUse(9) = True
+                    mblnFkeyUse(F印刷) = True
                 End If
             Else
-                mblnFkeyUse(4) = True
-                mblnFkeyUse(9) = True
+                mblnFkeyUse(Fモニター) = True
+                mblnFkeyUse(F印刷) = True
 
             End If
 
@@ -481,27 +481,27 @@ Partial Public Class frmH0302MT
                 Me.cboKUBUN.SelectedIndex = 3 Or _
                 Me.cboKUBUN.SelectedIndex = 5) _
                 Then
-                mblnFkeyUse(9) = False
+                mblnFkeyUse(F印刷) = False
             End If
 
             If gblnMT1210 = True Then
-                mblnFkeyUse(10) = True
+                mblnFkeyUse(F商品) = True
             End If
             If genmMode = 処理Mode.新規 Then
-                mblnFkeyUse(11) = False
+                mblnFkeyUse(F検索) = False
             Else
-                mblnFkeyUse(11) = True
+                mblnFkeyUse(F検索) = True
             End If
-            mblnFkeyUse(12) = False
-            mblnFkeyUse(13) = True
+            mblnFkeyUse(F実行) = False
+            mblnFkeyUse(F担当) = True
             ' F17 is off when gblnModeASP is set. Load sets that flag before the screen is reset
             ' here.
-            mblnFkeyUse(17) = Not gblnModeASP
+            mblnFkeyUse(F設定) = Not gblnModeASP
             ' F5 is available only when this screen runs under program id H0302NZ.
             If gstrPGMID = "H0302NZ" Then
-                mblnFkeyUse(5) = True
+                mblnFkeyUse(Fフリー) = True
             Else
-                mblnFkeyUse(5) = False
+                mblnFkeyUse(Fフリー) = False
             End If
             Call subFkey_Function()
 
@@ -611,7 +611,7 @@ Partial Public Class frmH0302MT
         Else
             Select Case True
                 ' Select Case True runs the first Case whose expression is True.
-                Case 1 = intI Or 3 = intI Or 13 = intI
+                Case F終了 = intI Or F中止 = intI Or F担当 = intI
                     '流れ　終了-----------------------------
                     NnsTextBox.NnsTextBox.NnsExitCheckSh = False
                     '
@@ -619,7 +619,7 @@ Partial Public Class frmH0302MT
                     '--------------------------------------
             End Select
             ' F10 is handled separately so it can combine with the case above.
-            If intI = 10 Then
+            If intI = F商品 Then
                 mblnFlagMT1210 = True
             End If
         End If

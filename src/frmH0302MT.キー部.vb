@@ -409,26 +409,26 @@ Partial Public Class frmH0302MT
         Dim intI As Integer
 
         '各処理初期化
-        For intI = 2 To 13
+        For intI = KeyCtrl.区分 To KeyCtrl.伝票番号
             If 0 < gudt項目Data0302(intI).intInit Or bln初期化 Then
                 ' mblnChk_Cancel is held True while defaults are written, so the Validated
                 ' handlers skip their lock-date warnings for these programmatic changes.
                 mblnChk_Cancel = True
                 Select Case intI
-                    Case 2
+                    Case KeyCtrl.区分
                         cboKUBUN.SelectedIndex = CInt(gudt項目Data0302(intI).strNewSet)
-                    Case 3
+                    Case KeyCtrl.委託仕入
                         ' The default applies only when the checkbox is visible, so a hidden
                         ' option is never left checked.
                         chkItaku.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkItaku.Visible)
-                    Case 4
+                    Case KeyCtrl.特売仕入
                         chkTOKUBAI.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkTOKUBAI.Visible)
-                    Case 5
+                    Case KeyCtrl.伝票印刷
                         chkPrint.Checked = (CBool(gudt項目Data0302(intI).strNewSet) And chkPrint.Visible)
-                    Case 6
+                    Case KeyCtrl.店舗
                         ' Any value other than 99999 uses the processing store; 99999 falls back
                         ' to gintIni店舗.
-                        If gintIni処理店舗 <> 99999 Then
+                        If gintIni処理店舗 <> C_本部店舗 Then
                             mctrlKey(intI).Text = gintIni処理店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni処理店舗)
                         Else
@@ -436,14 +436,14 @@ Partial Public Class frmH0302MT
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni店舗)
                         End If
 
-                    Case 7
+                    Case KeyCtrl.仕入先
                         mctrlKey(intI).Text = gudt項目Data0302(intI).strNewSet
                         lblSiireNM.Text = ""
                         lblSOUGAKU.Text = ""
-                    Case 8
+                    Case KeyCtrl.担当者
                         mctrlKey(intI).Text = glngIni担当者.ToString
                         lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, glngIni担当者)
-                    Case 10
+                    Case KeyCtrl.帳合先
                         mctrlKey(intI).Text = gudt項目Data0302(intI).strNewSet
 
                         ' A hidden Tyouai field is forced to "0", which the header check and the
@@ -452,7 +452,7 @@ Partial Public Class frmH0302MT
 
                         lblTyouaiNM.Text = ""
 
-                    Case 11, 12
+                    Case KeyCtrl.処理日付, KeyCtrl.伝票日付
                         ' A zero default leaves the date blank; any other value fills in today's
                         ' date as yyyy/MM/dd.
                         If 0 = fncCheck_CInt(gudt項目Data0302(intI).strNewSet) Then
@@ -473,7 +473,7 @@ Partial Public Class frmH0302MT
     Private Sub subSetFocus_KeyControl()
         Dim intI As Integer
         mblnChk_Cancel = True
-        For intI = 2 To 13
+        For intI = KeyCtrl.区分 To KeyCtrl.伝票番号
             ' The first key control flagged with intFocus gets focus; with none flagged, control 2
             ' does.
             If 0 < gudt項目Data0302(intI).intFocus Then
@@ -483,7 +483,7 @@ Partial Public Class frmH0302MT
 
             End If
         Next
-        mctrlKey(2).Focus()
+        mctrlKey(KeyCtrl.区分).Focus()
         mblnChk_Cancel = False
 
 
@@ -497,25 +497,25 @@ Partial Public Class frmH0302MT
         Dim intGamen As Integer
 
         ' Index 9 is never checked, and the first blank field stops the loop with its message.
-        For intGamen = 6 To 13
+        For intGamen = KeyCtrl.店舗 To KeyCtrl.伝票番号
 
-            If intGamen <> 9 Then
+            If intGamen <> KeyCtrl.備考 Then
                 If mctrlKey(intGamen).Text = "" Then
                     Select Case intGamen
-                        Case 6
+                        Case KeyCtrl.店舗
                             strMsg = mXml画面定義.XmlTENPO & "番号の入力がありません"
-                        Case 7
+                        Case KeyCtrl.仕入先
                             strMsg = mXml画面定義.XmlSIIRE & "の入力がありません"
-                        Case 8
+                        Case KeyCtrl.担当者
                             strMsg = mXml画面定義.XmlTANTO & "の入力がありません"
-                        Case 10
+                        Case KeyCtrl.帳合先
                             If txtTyouai.Visible = False Then Exit For
                             strMsg = "帳合先の入力がありません"
-                        Case 11
+                        Case KeyCtrl.処理日付
                             strMsg = "処理日の入力がありません"
-                        Case 12
+                        Case KeyCtrl.伝票日付
                             strMsg = "伝票日付の入力がありません"
-                        Case 13
+                        Case KeyCtrl.伝票番号
                             strMsg = "伝票番号の入力がありません"
                     End Select
                     Exit For
@@ -529,21 +529,21 @@ Partial Public Class frmH0302MT
             If "未登録" = fncGetNM_MyTable(gdtbTENPO, CInt(txtTenpo.Text)) Then
 
                 strMsg = mXml画面定義.XmlTENPO & "番号の登録がありません"
-                intGamen = 6
+                intGamen = KeyCtrl.店舗
             End If
         End If
 
         If strMsg = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbSIIRE, CInt(txtSiire.Text)) Then
                 strMsg = mXml画面定義.XmlSIIRE & "の登録がありません"
-                intGamen = 7
+                intGamen = KeyCtrl.仕入先
             End If
         End If
 
         If strMsg = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbTANTO, CInt(txtTanto.Text)) Then
                 strMsg = mXml画面定義.XmlTANTO & "番号の登録がありません"
-                intGamen = 8
+                intGamen = KeyCtrl.担当者
             End If
         End If
 
@@ -554,7 +554,7 @@ Partial Public Class frmH0302MT
                 If txtTyouai.Visible Then
                     If "未登録" = fncGetNM_MyTable(gdtbTYOUAI, CInt(txtTyouai.Text)) Then
                         strMsg = "正しい帳合先ではりません"
-                        intGamen = 10
+                        intGamen = KeyCtrl.帳合先
                     End If
                 End If
             End If
@@ -570,7 +570,7 @@ Partial Public Class frmH0302MT
 
         '伝票No空白の場合
 
-        If CInt(mctrlKey(13).Text.Trim) = 0 Then
+        If CInt(mctrlKey(KeyCtrl.伝票番号).Text.Trim) = 0 Then
             ' A slip number of 0 fails without any message.
             Return False
 
@@ -615,17 +615,17 @@ Partial Public Class frmH0302MT
             End If
 
             If gint返品DDATE = 1 Then
-                mblnFkeyUse(9) = False
+                mblnFkeyUse(F印刷) = False
                 Call subFkey_Function()
             End If
             ' This sets F4 and F9 again regardless of the gint返品DDATE step above; F9 stays enabled
             ' only outside new mode.
             If genmMode = 処理Mode.新規 Then
-                mblnFkeyUse(4) = False
-                mblnFkeyUse(9) = False
+                mblnFkeyUse(Fモニター) = False
+                mblnFkeyUse(F印刷) = False
             Else
-                mblnFkeyUse(4) = False
-                mblnFkeyUse(9) = True
+                mblnFkeyUse(Fモニター) = False
+                mblnFkeyUse(F印刷) = True
             End If
 
             Call subFkey_Function()
@@ -636,11 +636,11 @@ Partial Public Class frmH0302MT
             ' Going back to a normal type clears the fixed slip date that a return was given.
             If txtDDate.Text = "2099/12/31" Then txtDDate.Text = ""
             ' F4 and F9 are re-enabled only if F9 had been turned off.
-            If mblnFkeyUse(9) = False Then
+            If mblnFkeyUse(F印刷) = False Then
                 '各汎用Fkey設定
                 '登録　クリア
-                mblnFkeyUse(4) = True
-                mblnFkeyUse(9) = True
+                mblnFkeyUse(Fモニター) = True
+                mblnFkeyUse(F印刷) = True
                 Call subFkey_Function()
             End If
         End If

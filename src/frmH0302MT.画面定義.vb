@@ -361,99 +361,99 @@ Partial Public Class frmH0302MT
         With Me.CntFP
             .mcntFP_Init()
             .mcntFPintF_FUNC(0) = True
-            .mcntFPintF_FUNC(1) = True
-            .mcntFPstrL_NAME(1) = "F1"
-            .mcntFPstrB_NAME(1) = strF1Name
-            .mcntFPcolBColor(1) = Color.LightCoral
-            .mcntFPcolFColor(1) = Color.Black
+            .mcntFPintF_FUNC(F終了) = True
+            .mcntFPstrL_NAME(F終了) = "F1"
+            .mcntFPstrB_NAME(F終了) = strF1Name
+            .mcntFPcolBColor(F終了) = Color.LightCoral
+            .mcntFPcolFColor(F終了) = Color.Black
 
             ' Only slots 0, 1, 13, 15, 17 and 19 start enabled. The rest are switched on later.
-            .mcntFPintF_FUNC(3) = False
-            .mcntFPstrL_NAME(3) = "F3"
-            .mcntFPstrB_NAME(3) = "中止"
-            .mcntFPcolBColor(3) = Color.LightPink
-            .mcntFPcolFColor(3) = Color.Red
+            .mcntFPintF_FUNC(F中止) = False
+            .mcntFPstrL_NAME(F中止) = "F3"
+            .mcntFPstrB_NAME(F中止) = "中止"
+            .mcntFPcolBColor(F中止) = Color.LightPink
+            .mcntFPcolFColor(F中止) = Color.Red
 
-            .mcntFPintF_FUNC(4) = False
-            .mcntFPstrL_NAME(4) = "F4 "
-            .mcntFPstrB_NAME(4) = "モニター"
-            .mcntFPcolBColor(4) = gcolB印字
-            .mcntFPcolFColor(4) = gcolF印字
+            .mcntFPintF_FUNC(Fモニター) = False
+            .mcntFPstrL_NAME(Fモニター) = "F4 "
+            .mcntFPstrB_NAME(Fモニター) = "モニター"
+            .mcntFPcolBColor(Fモニター) = gcolB印字
+            .mcntFPcolFColor(Fモニター) = gcolF印字
 
-            .mcntFPintF_FUNC(5) = False
-            .mcntFPstrL_NAME(5) = "F5"
-            .mcntFPstrB_NAME(5) = "ＥＯＳ"
-            .mcntFPcolBColor(5) = gcolBフリー
-            .mcntFPcolFColor(5) = gcolFフリー
+            .mcntFPintF_FUNC(Fフリー) = False
+            .mcntFPstrL_NAME(Fフリー) = "F5"
+            .mcntFPstrB_NAME(Fフリー) = "ＥＯＳ"
+            .mcntFPcolBColor(Fフリー) = gcolBフリー
+            .mcntFPcolFColor(Fフリー) = gcolFフリー
 
-            .mcntFPintF_FUNC(6) = False
-            .mcntFPstrL_NAME(6) = "F6"
-            .mcntFPstrB_NAME(6) = "新規"
-            .mcntFPcolBColor(6) = gcolB新規
-            .mcntFPcolFColor(6) = gcolF新規
+            .mcntFPintF_FUNC(F新規) = False
+            .mcntFPstrL_NAME(F新規) = "F6"
+            .mcntFPstrB_NAME(F新規) = "新規"
+            .mcntFPcolBColor(F新規) = gcolB新規
+            .mcntFPcolFColor(F新規) = gcolF新規
 
-            .mcntFPintF_FUNC(7) = False
-            .mcntFPstrL_NAME(7) = "F7"
-            .mcntFPstrB_NAME(7) = "変更"
-            .mcntFPcolBColor(7) = gcolB変更
-            .mcntFPcolFColor(7) = gcolF変更
+            .mcntFPintF_FUNC(F変更) = False
+            .mcntFPstrL_NAME(F変更) = "F7"
+            .mcntFPstrB_NAME(F変更) = "変更"
+            .mcntFPcolBColor(F変更) = gcolB変更
+            .mcntFPcolFColor(F変更) = gcolF変更
 
-            .mcntFPintF_FUNC(8) = False
-            .mcntFPstrL_NAME(8) = "F8"
-            .mcntFPstrB_NAME(8) = "削除"
-            .mcntFPcolBColor(8) = gcolB削除
-            .mcntFPcolFColor(8) = gcolF削除
+            .mcntFPintF_FUNC(F削除) = False
+            .mcntFPstrL_NAME(F削除) = "F8"
+            .mcntFPstrB_NAME(F削除) = "削除"
+            .mcntFPcolBColor(F削除) = gcolB削除
+            .mcntFPcolFColor(F削除) = gcolF削除
 
-            .mcntFPintF_FUNC(9) = False
-            .mcntFPstrL_NAME(9) = "F9"
-            .mcntFPstrB_NAME(9) = "伝票印刷"
-            .mcntFPcolBColor(9) = gcolB印字
-            .mcntFPcolFColor(9) = gcolF印字
+            .mcntFPintF_FUNC(F印刷) = False
+            .mcntFPstrL_NAME(F印刷) = "F9"
+            .mcntFPstrB_NAME(F印刷) = "伝票印刷"
+            .mcntFPcolBColor(F印刷) = gcolB印字
+            .mcntFPcolFColor(F印刷) = gcolF印字
 
-            .mcntFPintF_FUNC(10) = False
-            .mcntFPstrL_NAME(10) = "F10"
-            .mcntFPstrB_NAME(10) = mXml画面定義.XmlSYOHN & "登録"
-            .mcntFPcolBColor(10) = Color.LightPink
-            .mcntFPcolFColor(10) = Color.Black
+            .mcntFPintF_FUNC(F商品) = False
+            .mcntFPstrL_NAME(F商品) = "F10"
+            .mcntFPstrB_NAME(F商品) = mXml画面定義.XmlSYOHN & "登録"
+            .mcntFPcolBColor(F商品) = Color.LightPink
+            .mcntFPcolFColor(F商品) = Color.Black
 
-            .mcntFPintF_FUNC(11) = False
-            .mcntFPstrL_NAME(11) = "F11"
-            .mcntFPstrB_NAME(11) = "検索"
-            .mcntFPcolBColor(11) = Color.LightGray
-            .mcntFPcolFColor(11) = Color.Black
+            .mcntFPintF_FUNC(F検索) = False
+            .mcntFPstrL_NAME(F検索) = "F11"
+            .mcntFPstrB_NAME(F検索) = "検索"
+            .mcntFPcolBColor(F検索) = Color.LightGray
+            .mcntFPcolFColor(F検索) = Color.Black
 
-            .mcntFPintF_FUNC(12) = False
-            .mcntFPstrL_NAME(12) = "F12"
-            .mcntFPstrB_NAME(12) = "実行"
-            .mcntFPcolBColor(12) = Color.WhiteSmoke
-            .mcntFPcolFColor(12) = Color.DarkGreen
+            .mcntFPintF_FUNC(F実行) = False
+            .mcntFPstrL_NAME(F実行) = "F12"
+            .mcntFPstrB_NAME(F実行) = "実行"
+            .mcntFPcolBColor(F実行) = Color.WhiteSmoke
+            .mcntFPcolFColor(F実行) = Color.DarkGreen
 
-            .mcntFPintF_FUNC(13) = True
-            .mcntFPstrL_NAME(13) = "F1 "
-            .mcntFPstrB_NAME(13) = mXml画面定義.XmlTANTO & ""
-            .mcntFPcolBColor(13) = Color.LightGray
-            .mcntFPcolFColor(13) = Color.Black
+            .mcntFPintF_FUNC(F担当) = True
+            .mcntFPstrL_NAME(F担当) = "F1 "
+            .mcntFPstrB_NAME(F担当) = mXml画面定義.XmlTANTO & ""
+            .mcntFPcolBColor(F担当) = Color.LightGray
+            .mcntFPcolFColor(F担当) = Color.Black
 
-            .mcntFPintF_FUNC(15) = True
-            .mcntFPstrL_NAME(15) = "F3 "
-            .mcntFPstrB_NAME(15) = "印刷ｸﾘｱ"
-            .mcntFPcolBColor(15) = Color.LightPink
-            .mcntFPcolFColor(15) = Color.Red
+            .mcntFPintF_FUNC(F印刷ｸﾘｱ) = True
+            .mcntFPstrL_NAME(F印刷ｸﾘｱ) = "F3 "
+            .mcntFPstrB_NAME(F印刷ｸﾘｱ) = "印刷ｸﾘｱ"
+            .mcntFPcolBColor(F印刷ｸﾘｱ) = Color.LightPink
+            .mcntFPcolFColor(F印刷ｸﾘｱ) = Color.Red
 
-            .mcntFPintF_FUNC(17) = True
-            .mcntFPstrL_NAME(17) = "F5 "
-            .mcntFPstrB_NAME(17) = "設定"
-            .mcntFPcolBColor(17) = Color.LightGray
-            .mcntFPcolFColor(17) = Color.Black
+            .mcntFPintF_FUNC(F設定) = True
+            .mcntFPstrL_NAME(F設定) = "F5 "
+            .mcntFPstrB_NAME(F設定) = "設定"
+            .mcntFPcolBColor(F設定) = Color.LightGray
+            .mcntFPcolFColor(F設定) = Color.Black
 
-            .mcntFPintF_FUNC(19) = True
-            .mcntFPstrL_NAME(19) = "F7 "
-            .mcntFPstrB_NAME(19) = "仕入履歴"
-            .mcntFPcolBColor(19) = gcolB変更
-            .mcntFPcolFColor(19) = gcolF変更
+            .mcntFPintF_FUNC(F履歴) = True
+            .mcntFPstrL_NAME(F履歴) = "F7 "
+            .mcntFPstrB_NAME(F履歴) = "仕入履歴"
+            .mcntFPcolBColor(F履歴) = gcolB変更
+            .mcntFPcolFColor(F履歴) = gcolF変更
 
             ' blnFkeyUse must hold at least 25 elements, since indexes 1–24 are copied.
-            For intI = 1 To 24
+            For intI = 1 To C_MAX_Fkey
                 blnFkeyUse(intI) = .mcntFPintF_FUNC(intI)
             Next
         End With
@@ -526,40 +526,40 @@ Partial Public Class frmH0302MT
         Dim strData() As String
 
         strData = Split(mXml画面定義.Xml区分, ",")
-        Call sub各項目定義変換処理(strData, 2)
+        Call sub各項目定義変換処理(strData, KeyCtrl.区分)
 
         strData = Split(mXml画面定義.Xml委託仕入, ",")
-        Call sub各項目定義変換処理(strData, 3)
+        Call sub各項目定義変換処理(strData, KeyCtrl.委託仕入)
 
         strData = Split(mXml画面定義.Xml特売仕入, ",")
-        Call sub各項目定義変換処理(strData, 4)
+        Call sub各項目定義変換処理(strData, KeyCtrl.特売仕入)
 
         strData = Split(mXml画面定義.Xml伝票印刷, ",")
-        Call sub各項目定義変換処理(strData, 5)
+        Call sub各項目定義変換処理(strData, KeyCtrl.伝票印刷)
 
         strData = Split(mXml画面定義.Xml店舗, ",")
-        Call sub各項目定義変換処理(strData, 6)
+        Call sub各項目定義変換処理(strData, KeyCtrl.店舗)
 
         strData = Split(mXml画面定義.Xml仕入先, ",")
-        Call sub各項目定義変換処理(strData, 7)
+        Call sub各項目定義変換処理(strData, KeyCtrl.仕入先)
 
         strData = Split(mXml画面定義.Xml担当者, ",")
-        Call sub各項目定義変換処理(strData, 8)
+        Call sub各項目定義変換処理(strData, KeyCtrl.担当者)
 
         strData = Split(mXml画面定義.Xml備考, ",")
-        Call sub各項目定義変換処理(strData, 9)
+        Call sub各項目定義変換処理(strData, KeyCtrl.備考)
 
         strData = Split(mXml画面定義.Xml帳合先, ",")
-        Call sub各項目定義変換処理(strData, 10)
+        Call sub各項目定義変換処理(strData, KeyCtrl.帳合先)
 
         strData = Split(mXml画面定義.Xml処理日付, ",")
-        Call sub各項目定義変換処理(strData, 11)
+        Call sub各項目定義変換処理(strData, KeyCtrl.処理日付)
 
         strData = Split(mXml画面定義.Xml伝票日付, ",")
-        Call sub各項目定義変換処理(strData, 12)
+        Call sub各項目定義変換処理(strData, KeyCtrl.伝票日付)
 
         strData = Split(mXml画面定義.Xml伝票番号, ",")
-        Call sub各項目定義変換処理(strData, 13)
+        Call sub各項目定義変換処理(strData, KeyCtrl.伝票番号)
 
     End Sub
 
@@ -583,21 +583,21 @@ Partial Public Class frmH0302MT
 
     Private Sub sub画面項目セット処理()
         With Me
-            subSet画面項目属性(2, .lbl区分, .cboKUBUN)
-            subSet画面項目属性(3, Nothing, .chkItaku)
-            subSet画面項目属性(4, Nothing, .chkTOKUBAI)
-            subSet画面項目属性(5, Nothing, .chkPrint)
-            subSet画面項目属性(6, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
-            subSet画面項目属性(7, .lblSiireCD, .txtSiire, .lblSiireNM)
-            subSet画面項目属性(8, .lblTantoCD, .txtTanto, .lblTantoNM)
-            subSet画面項目属性(9, .lblBiko, .txtBiko)
-            subSet画面項目属性(10, .lblTyouaiCD, .txtTyouai, .lblTyouaiNM)
-            subSet画面項目属性(11, .lblSDate, .txtSDate)
-            subSet画面項目属性(12, .lblDDate, .txtDDate)
-            subSet画面項目属性(13, .lblDenp, .txtDenp)
+            subSet画面項目属性(KeyCtrl.区分, .lbl区分, .cboKUBUN)
+            subSet画面項目属性(KeyCtrl.委託仕入, Nothing, .chkItaku)
+            subSet画面項目属性(KeyCtrl.特売仕入, Nothing, .chkTOKUBAI)
+            subSet画面項目属性(KeyCtrl.伝票印刷, Nothing, .chkPrint)
+            subSet画面項目属性(KeyCtrl.店舗, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
+            subSet画面項目属性(KeyCtrl.仕入先, .lblSiireCD, .txtSiire, .lblSiireNM)
+            subSet画面項目属性(KeyCtrl.担当者, .lblTantoCD, .txtTanto, .lblTantoNM)
+            subSet画面項目属性(KeyCtrl.備考, .lblBiko, .txtBiko)
+            subSet画面項目属性(KeyCtrl.帳合先, .lblTyouaiCD, .txtTyouai, .lblTyouaiNM)
+            subSet画面項目属性(KeyCtrl.処理日付, .lblSDate, .txtSDate)
+            subSet画面項目属性(KeyCtrl.伝票日付, .lblDDate, .txtDDate)
+            subSet画面項目属性(KeyCtrl.伝票番号, .lblDenp, .txtDenp)
             ' Level ≠ 0 is tested here, so a negative level shows the combo even though the field
             ' itself stays hidden.
-            .cboTyouai.Visible = (gudt項目Data0302(10).intLevel <> 0)
+            .cboTyouai.Visible = (gudt項目Data0302(KeyCtrl.帳合先).intLevel <> 0)
         End With
     End Sub
 
@@ -634,7 +634,7 @@ Partial Public Class frmH0302MT
                 End If
                 ' The total label appears only together with the supplier field and is never
                 ' hidden by this routine.
-                If intI = 7 Then
+                If intI = KeyCtrl.仕入先 Then
                     lblSOUGAKU.Visible = True
                 End If
             End If
