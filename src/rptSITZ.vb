@@ -42,7 +42,7 @@ Public Class rptSITZ
     ''' 伝票の頭書き（表題・区分・伝票番号・伝票日付・店舗・仕入先・担当者・備考と明細の見出しの罫線）。
     ''' fncDate は伝票日付の値（yyyyMMdd の数か文字）。戻り値は明細の見出しを置く Y。
     ''' </summary>
-    Friend Shared Function fncSlipHeader(ByVal sec As GrapeCity.ActiveReports.Section, ByVal strTitle As String, _
+    Friend Shared Function fncSlipHeader(ByVal sec As GrapeCity.ActiveReports.SectionReportModel.Section, ByVal strTitle As String, _
                                     ByVal fncDate As Func(Of DataRow(), Object)) As Single
         With sec
             .AddLabel(0, 0, 0, strTitle, 16, StringAlignment.Center, True)

@@ -849,7 +849,7 @@ Namespace H1210MT
             mlngShown = -1
             mblnFromTable = True        ' 開くときは欄を空にしてから読む
             subLoadIfChanged()
-            Me.ActiveControl = If(glngInJan > 0, CType(mtxtNM, Control), mtxtJan)
+            Me.ActiveControl = If(glngInJan > 0, mtxtNM, mtxtJan)
             Dim ctlBack As Control = DialogFocus.fncFocused()
             Dim R As DialogResult = MyBase.ShowDialog()
             DialogFocus.subRestore(ctlBack)

@@ -26,13 +26,13 @@ Namespace GrapeCity.ActiveReports
         End Property
 
         ''' <summary>各ページの先頭（そのページ最初の行の値）。</summary>
-        Protected ReadOnly Property PageHeader As New Section
+        Protected ReadOnly Property PageHeader As New Global.GrapeCity.ActiveReports.SectionReportModel.Section
         ''' <summary>1 行ごと。</summary>
-        Protected ReadOnly Property Detail As New Section
+        Protected ReadOnly Property Detail As New Global.GrapeCity.ActiveReports.SectionReportModel.Section
         ''' <summary>グループの最後（合計はグループの行）。</summary>
-        Protected ReadOnly Property GroupFooter As New Section
+        Protected ReadOnly Property GroupFooter As New Global.GrapeCity.ActiveReports.SectionReportModel.Section
         ''' <summary>帳票の最後（合計は全行）。</summary>
-        Protected ReadOnly Property ReportFooter As New Section
+        Protected ReadOnly Property ReportFooter As New Global.GrapeCity.ActiveReports.SectionReportModel.Section
         ''' <summary>この列の値が替わるとグループが替わる。空なら全行で 1 グループ。</summary>
         Protected Property GroupFields As String() = {}
         ''' <summary>グループごとに改ページする。</summary>
@@ -41,7 +41,7 @@ Namespace GrapeCity.ActiveReports
         Protected Property ColumnTitleTop As Single = 0
 
         Private msngColumnX As Single = 0          '次の AddColumn の X
-        Private mPage As Global.GrapeCity.ActiveReports.Document.DocumentPage
+        Private mPage As Global.GrapeCity.ActiveReports.Document.Section.Page
         Private msngY As Single
         Private msngPageW As Single                 '用紙(mm)
         Private msngPageH As Single
@@ -128,7 +128,7 @@ Namespace GrapeCity.ActiveReports
         End Function
 
         Private Sub subNewPage(ByVal r As DataRow)
-            mPage = New Global.GrapeCity.ActiveReports.Document.DocumentPage With {.Width = msngPageW, .Height = msngPageH}
+            mPage = New Global.GrapeCity.ActiveReports.Document.Section.Page With {.Width = msngPageW, .Height = msngPageH}
             mDocument.Pages.Add(mPage)
             msngY = mcMARGIN
             PageHeader.subDraw(mPage, mcMARGIN, msngY, msngWidth, {r})
@@ -136,7 +136,7 @@ Namespace GrapeCity.ActiveReports
         End Sub
 
         ''' <summary>セクションを今の位置に置く。入らなければ改ページする。</summary>
-        Private Sub subPut(ByVal sec As Section, ByVal rows As DataRow())
+        Private Sub subPut(ByVal sec As Global.GrapeCity.ActiveReports.SectionReportModel.Section, ByVal rows As DataRow())
             If sec.Height <= 0 Then Return
             If msngY + sec.Height > msngBottom Then
                 subNewPage(rows(rows.Length - 1))
@@ -145,6 +145,10 @@ Namespace GrapeCity.ActiveReports
             msngY += sec.Height
         End Sub
     End Class
+
+End Namespace
+
+Namespace GrapeCity.ActiveReports.SectionReportModel
 
     ''' <summary>帳票の 1 区画。高さ(mm)とその中のフィールド。</summary>
     Public Class Section
@@ -221,7 +225,7 @@ Namespace GrapeCity.ActiveReports
         End Function
 
         ''' <summary>ページの (x0, y0) を左上としてフィールドを描き込む。</summary>
-        Friend Sub subDraw(ByVal page As Global.GrapeCity.ActiveReports.Document.DocumentPage, _
+        Friend Sub subDraw(ByVal page As Global.GrapeCity.ActiveReports.Document.Section.Page, _
                            ByVal x0 As Single, ByVal y0 As Single, ByVal sngWidth As Single, ByVal rows As DataRow())
             For Each f As FieldDef In mlstField
                 Dim w As Single = f.Width
@@ -247,8 +251,8 @@ Namespace GrapeCity.ActiveReports.Document
 
     ''' <summary>割り付けたページの集まり。</summary>
     Public Class SectionDocument
-        Public ReadOnly Property Pages As New List(Of DocumentPage)
-        Public ReadOnly Property Printer As New DocumentPrinter
+        Public ReadOnly Property Pages As New List(Of Global.GrapeCity.ActiveReports.Document.Section.Page)
+        Public ReadOnly Property Printer As New Global.GrapeCity.ActiveReports.Printing.Printer
 
         ''' <summary>Run がページを作り直した。</summary>
         Public Event PagesChanged As EventHandler
@@ -256,18 +260,6 @@ Namespace GrapeCity.ActiveReports.Document
         Friend Sub subPagesChanged()
             RaiseEvent PagesChanged(Me, EventArgs.Empty)
         End Sub
-    End Class
-
-    ''' <summary>用紙の向き（装置は動かさない）。</summary>
-    Public Class DocumentPrinter
-        Public Property Landscape As Boolean = False
-    End Class
-
-    ''' <summary>1 ページ（mm）。</summary>
-    Public Class DocumentPage
-        Public Property Width As Single
-        Public Property Height As Single
-        Public ReadOnly Property Items As New List(Of PageItem)
     End Class
 
     ''' <summary>ページ上の文字 1 つ、または横罫線（mm、文字はポイント）。</summary>
@@ -281,6 +273,26 @@ Namespace GrapeCity.ActiveReports.Document
         Public Property Bold As Boolean
         Public Property Align As StringAlignment = StringAlignment.Near
         Public Property IsLine As Boolean
+    End Class
+
+End Namespace
+
+Namespace GrapeCity.ActiveReports.Document.Section
+
+    ''' <summary>1 ページ（mm）。</summary>
+    Public Class Page
+        Public Property Width As Single
+        Public Property Height As Single
+        Public ReadOnly Property Items As New List(Of Global.GrapeCity.ActiveReports.Document.PageItem)
+    End Class
+
+End Namespace
+
+Namespace GrapeCity.ActiveReports.Printing
+
+    ''' <summary>用紙の向き（装置は動かさない）。</summary>
+    Public Class Printer
+        Public Property Landscape As Boolean = False
     End Class
 
 End Namespace
@@ -391,10 +403,10 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
         Private Class PageView
             Inherits Control
 
-            Public ReadOnly Page As Global.GrapeCity.ActiveReports.Document.DocumentPage
+            Public ReadOnly Page As Global.GrapeCity.ActiveReports.Document.Section.Page
             Public sngScale As Single = 3
 
-            Public Sub New(ByVal p As Global.GrapeCity.ActiveReports.Document.DocumentPage)
+            Public Sub New(ByVal p As Global.GrapeCity.ActiveReports.Document.Section.Page)
                 Page = p
                 BackColor = Color.White
                 SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)

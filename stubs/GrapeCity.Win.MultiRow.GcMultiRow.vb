@@ -1139,7 +1139,7 @@ Namespace GrapeCity.Win.MultiRow
         ''' </summary>
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
             If mTemplate IsNot Nothing AndAlso mlstRows.Count > 0 Then
-                Dim objAction As SelectionAction = mShortcut.fncFind(keyData)
+                Dim objAction As IAction = mShortcut.fncFind(keyData)
                 If objAction IsNot Nothing Then
                     objAction.Execute(Me)
                     Return True

@@ -117,7 +117,6 @@ Namespace GrapeCity.Win.MultiRow
         Private mDisabledForeColor As Color = Color.Empty
         Private mFont As Font
         Private menmTextAlign As MultiRowContentAlignment = MultiRowContentAlignment.MiddleLeft
-        Private mblnTextAlignSet As Boolean
         Private menmGradientStyle As GradientStyle = GradientStyle.None
         Private mblnGradientSet As Boolean        ' GradientStyle が明示されたか（未設定なら交互行の設定を継ぐ）
         Private mGradientColors As Color()
@@ -178,7 +177,6 @@ Namespace GrapeCity.Win.MultiRow
             End Get
             Set(value As MultiRowContentAlignment)
                 menmTextAlign = value
-                mblnTextAlignSet = True
                 subChanged()
             End Set
         End Property
@@ -216,12 +214,6 @@ Namespace GrapeCity.Win.MultiRow
         Public Property ImeMode As ImeMode = ImeMode.NoControl
         Public Property ImeSentenceMode As ImeSentenceMode
         Public Property GradientDirection As GradientDirection
-
-        Friend ReadOnly Property IsTextAlignSet As Boolean
-            Get
-                Return mblnTextAlignSet
-            End Get
-        End Property
 
         Friend ReadOnly Property IsGradientSet As Boolean
             Get
@@ -619,14 +611,19 @@ Namespace GrapeCity.Win.MultiRow
 
 #Region "カーソル移動の操作"
     ''' <summary>グリッドに対する一つの操作（キーに割り当てたり、Execute で実行したりする）。</summary>
-    Public Class SelectionAction
+    Public Interface IAction
+        Sub Execute(ByVal target As GcMultiRow)
+    End Interface
+
+    Friend Class SelectionAction
+        Implements IAction
         Private ReadOnly mAction As Action(Of GcMultiRow)
 
         Friend Sub New(ByVal action As Action(Of GcMultiRow))
             mAction = action
         End Sub
 
-        Public Sub Execute(ByVal target As GcMultiRow)
+        Public Sub Execute(ByVal target As GcMultiRow) Implements IAction.Execute
             If target Is Nothing Then Return
             mAction(target)
         End Sub
@@ -638,25 +635,25 @@ Namespace GrapeCity.Win.MultiRow
         End Sub
 
         ''' <summary>タブ順で次のセルへ（行の最後のセルからは次の行の最初のセルへ）。</summary>
-        Public Shared ReadOnly Property MoveToNextCell As New SelectionAction(Sub(g) g.subMoveToNextCell())
+        Public Shared ReadOnly Property MoveToNextCell As IAction = New SelectionAction(Sub(g) g.subMoveToNextCell())
 
         ''' <summary>タブ順で最初のセル（先頭行から探す）へ。</summary>
-        Public Shared ReadOnly Property MoveToFirstCellByTabOrder As New SelectionAction(Sub(g) g.subMoveToFirstCell())
+        Public Shared ReadOnly Property MoveToFirstCellByTabOrder As IAction = New SelectionAction(Sub(g) g.subMoveToFirstCell())
 
         ''' <summary>前の行の同じセルへ。</summary>
-        Public Shared ReadOnly Property MoveToPreviousRow As New SelectionAction(Sub(g) g.subMoveRow(-1))
+        Public Shared ReadOnly Property MoveToPreviousRow As IAction = New SelectionAction(Sub(g) g.subMoveRow(-1))
     End Class
 
     ''' <summary>キーと操作の割り当て。</summary>
     Public Class ShortcutKeyManager
-        Private ReadOnly mdicKeys As New Dictionary(Of Keys, SelectionAction)()
+        Private ReadOnly mdicKeys As New Dictionary(Of Keys, IAction)()
 
-        Public Sub Register(ByVal action As SelectionAction, ByVal key As Keys)
+        Public Sub Register(ByVal action As IAction, ByVal key As Keys)
             mdicKeys(key) = action
         End Sub
 
-        Friend Function fncFind(ByVal key As Keys) As SelectionAction
-            Dim objAction As SelectionAction = Nothing
+        Friend Function fncFind(ByVal key As Keys) As IAction
+            Dim objAction As IAction = Nothing
             If mdicKeys.TryGetValue(key, objAction) Then Return objAction
             Return Nothing
         End Function

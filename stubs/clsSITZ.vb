@@ -618,8 +618,6 @@ Namespace clsSITZ
             Next
             Return cmd
         End Function
-
-        ' 空の文字は ' ' で保存する（読込側の NVL(..., ' ') と同じ）
 #End Region
 
     End Class

@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class EosTest
 
-    ''' <summary>未入荷選択の一覧で発注番号 intHDenp の行（無ければ何もしない）を選んで確定し、その行数を返す</summary>
+    ''' <summary>未入荷選択の一覧で発注番号 intHDenp の行（無ければ何もしない）を選んで確定し、その行数を lstCount に足す</summary>
     Private Shared Sub subPick(ByVal intHDenp As Integer, ByVal lstCount As List(Of Integer))
         ModalAnswer.Answer(Of frm未入荷選択)(
             Sub(f)

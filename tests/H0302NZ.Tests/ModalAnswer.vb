@@ -14,7 +14,7 @@ Friend Class ModalAnswer
         Enqueue(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
-    ''' <summary>見出し「確認」のメッセージボックスにボタンで答え、その文を strMsg に残す</summary>
+    ''' <summary>見出し「確認」のメッセージボックスにボタンで答え、その文を lstMsg に残す</summary>
     Public Shared Sub Message(ByVal enmResult As DialogResult, Optional ByVal lstMsg As List(Of String) = Nothing)
         Enqueue(Function(f) f.Text = "確認",
                 Sub(f)

@@ -29,7 +29,7 @@ Public Class NewSlipRulesTest
         ModalAnswer.Message(DialogResult.OK, lstMsg)
         subKeys(frm, "t:4900000000092", "Return")
         Assert.Contains("商品 未登録", lstMsg(0))
-        Assert.Equal("4900000000092", CStr(frm.mrsMeisai.EditingControl.Text))
+        Assert.Equal("4900000000092", frm.mrsMeisai.EditingControl.Text)
 
         ModalAnswer.Message(DialogResult.OK, lstMsg)
         subKeys(frm, "ctrl+a", "t:4900000000054", "Return")

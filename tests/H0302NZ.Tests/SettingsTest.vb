@@ -25,10 +25,10 @@ Public Class SettingsTest
             ModalAnswer.Answer(Of frmH0302MT_設定)(Sub(f)
                                                       f.cboUse2.SelectedIndex = 1       '委託仕入 使用しない
                                                       f.txtValue1.Text = "1"            '区分 初期値 02 返品
-                                                      f.BeginInvoke(Sub() f.CntFP.cntFkey_Down_Chk(12))
+                                                      f.BeginInvoke(Sub() f.CntFP.cntFkey_Down_Chk(F実行))
                                                   End Sub)
             ModalAnswer.Message(DialogResult.Yes)
-            frm.CntFP.cntFkey_Down_Chk(17)
+            frm.CntFP.cntFkey_Down_Chk(F設定)
 
             Assert.False(frm.chkItaku.Visible)
             Assert.Equal(1, frm.cboKUBUN.SelectedIndex)
@@ -57,7 +57,7 @@ Public Class SettingsTest
         Dim lstMsg As New List(Of String)
         subPassWord((gintIniSuperPassWord + 1).ToString)
         ModalAnswer.Message(DialogResult.OK, lstMsg)
-        frm.CntFP.cntFkey_Down_Chk(17)
+        frm.CntFP.cntFkey_Down_Chk(F設定)
 
         Assert.Contains("パスワードが違います", lstMsg.Single())
         Assert.Equal(strBack, IO.File.ReadAllText(mstrXml))
