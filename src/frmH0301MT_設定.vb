@@ -186,7 +186,7 @@ Public Class frmH0301MT_設定
     ''' <param name="sender"> イベント発生元 </param>
     ''' <param name="e"> キーイベント </param>
     ''-------------------------------------------------------------------------------
-    Private Sub FrmMT1205_設定_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmH0301MT_設定_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         'ファンクション区のKeyPushイベント
         If e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F12 Then
@@ -204,7 +204,7 @@ Public Class frmH0301MT_設定
     ''' <param name="sender"> イベント発生元 </param>
     ''' <param name="e"> キーイベント </param>
     ''-------------------------------------------------------------------------------
-    Private Sub frmH0301MT_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub frmH0301MT_設定_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
 
     End Sub
 

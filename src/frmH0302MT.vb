@@ -448,10 +448,10 @@ Partial Public Class frmH0302MT
                 End If
                 ' The four name labels get the colour 192,255,255 whenever the key area is
                 ' rebuilt.
-                .lblTenpoNM.BackColor = Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-                .lblSiireNM.BackColor = Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-                .lblTyouaiNM.BackColor = Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-                .lblTantoNM.BackColor = Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                .lblTenpoNM.BackColor = Color.FromArgb(192, 255, 255)
+                .lblSiireNM.BackColor = Color.FromArgb(192, 255, 255)
+                .lblTyouaiNM.BackColor = Color.FromArgb(192, 255, 255)
+                .lblTantoNM.BackColor = Color.FromArgb(192, 255, 255)
             End With
 
             mblnFkeyUse(F終了) = True

@@ -620,8 +620,6 @@ Partial Public Class frmH0302MT
     ''' BUMON. The DirectCast calls below throw if a cell's type changes.
     ''' </summary>
     Private Sub EditingControl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        '   Add 2019/01/30 複数行
-        Dim intRow As Integer
         Dim intRtn As Integer
         Dim intSearchKBN As Integer         '検索区分
         Dim objJan As Object
@@ -633,8 +631,6 @@ Partial Public Class frmH0302MT
             Exit Sub
         End If
 
-        '　入力行取得
-        intRow = mrsMeisai.CurrentRow.Index
         Select Case e.KeyCode
             Case Keys.Left
             Case Keys.Right

@@ -465,12 +465,8 @@ Partial Public Class frmH0302MT
         With mrsMeisai
             .AlternatingRowsDefaultCellStyle.GradientColors() = _
                     New System.Drawing.Color() { _
-                        System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), _
-                                            CType(CType(255, Byte), Integer), _
-                                            CType(CType(255, Byte), Integer)), _
-                        System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), _
-                                            CType(CType(255, Byte), Integer), _
-                                            CType(CType(255, Byte), Integer))}
+                        System.Drawing.Color.FromArgb(192, 255, 255), _
+                        System.Drawing.Color.FromArgb(192, 255, 255)}
             .AlternatingRowsDefaultCellStyle.GradientDirection = GrapeCity.Win.MultiRow.GradientDirection.Center
             .AlternatingRowsDefaultCellStyle.GradientStyle = GrapeCity.Win.MultiRow.GradientStyle.Vertical
 
