@@ -17,8 +17,15 @@ Friend Module UserKeys
         Dim pnt As Point = frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 10))
         Dim lngWindow As Long = frm.Handle.ToInt64()
         Dim ctx As New ApplicationContext()
-        Dim ctlEnd As New Control()     'キーの途中で画面が閉じても、ループを終える知らせが届くように
-        ctlEnd.CreateControl()
+        Dim evtSent As New Threading.ManualResetEventSlim()
+        'ループを終えるのは送り終えてダイアログが閉じてから（開いている間に終えると、その知らせをダイアログのループが受け取ってしまう）
+        Dim tmrEnd As New Timer With {.Interval = 100}
+        AddHandler tmrEnd.Tick, Sub()
+                                    If evtSent.IsSet AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f.Visible) Then
+                                        tmrEnd.Stop()
+                                        ctx.ExitThread()
+                                    End If
+                                End Sub
         ModalAnswer.Watch()
         Dim thr As New Threading.Thread(
             Sub()
@@ -35,11 +42,12 @@ Friend Module UserKeys
                     End If
                     Threading.Thread.Sleep(400)
                 Next
-                ctlEnd.BeginInvoke(New Action(AddressOf ctx.ExitThread))
+                evtSent.Set()
             End Sub)
         thr.Start()
+        tmrEnd.Start()
         Application.Run(ctx)
-        ctlEnd.Dispose()
+        tmrEnd.Dispose()
     End Sub
 
 End Module
